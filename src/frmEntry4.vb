@@ -1,0 +1,261 @@
+Partial Public Class frmEntry
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Loads saved delivery-charge document DCNo into the form: header fields, audit fields and one
+    ''' grid row per detail line. It also sets stateEntry to "delete" when the document is voided or
+    ''' already has a next process.
+    ''' </summary>
+    Public Sub GetEdit(ByVal DCNo As String)
+        Dim DtTemp As DataTable = ChargeApp.GetHeader(DCNo)
+        Dim DvTemp As DataTable = ChargeApp.GetDetail(DCNo)
+
+        ' With no header row nothing on the form changes, and the detail table is never read.
+        If DtTemp.Rows.Count > 0 Then
+            ' DataSource must be cleared before Items.Clear, because Items cannot be modified
+            ' while a data source is bound.
+            CbPostPeriod.DataSource = Nothing
+            CbPostPeriod.Items.Clear()
+            CbPostPeriod.DataSource = MasterLib.GetMstPeriod("AC01DlvCharge")
+            CbPostPeriod.DisplayMember = "DisplayText"
+            CbPostPeriod.ValueMember = "DisplayValue"
+
+            CbDelvChargYearNo.DataSource = Nothing
+            CbDelvChargYearNo.Items.Clear()
+            CbDelvChargYearNo.DataSource = MasterLib.GetMstYear
+            CbDelvChargYearNo.DisplayMember = "DisplayText"
+            CbDelvChargYearNo.ValueMember = "DisplayValue"
+
+            CbDelvChargMonthNo.DataSource = Nothing
+            CbDelvChargMonthNo.Items.Clear()
+            CbDelvChargMonthNo.DataSource = MasterLib.GetMstMonth
+            CbDelvChargMonthNo.DisplayMember = "DisplayText"
+            CbDelvChargMonthNo.ValueMember = "DisplayValue"
+
+            CbPostPeriod.SelectedValue = DtTemp.Rows(0)("PostPer")
+            ' DCNo must be at least 11 characters or Substring throws. For example, "AB240500012"
+            ' gives year "24", month 5 and number "00012".
+            CbDelvChargYearNo.SelectedValue = DCNo.Substring(2, 2)
+            ' The year is passed as text and the month as an Integer. SelectedValue selects
+            ' nothing when the value does not equal an item's value, type included.
+            CbDelvChargMonthNo.SelectedValue = CInt(DCNo.Substring(4, 2))
+            TxtDelvChargNo.Text = DCNo.Substring(6, 5)
+
+            If DvTemp.Rows.Count > 0 Then
+                ' This compares against whatever TxtDelvCharDate held before the header date is
+                ' loaded below. It must stay ahead of that assignment, or it would compare against
+                ' the document's own date.
+                If CDate(DvTemp.Rows(0)("DODate")).ToString("dd/MM/yyyy") < TxtDelvCharDate.Text Then
+                    TxtDelvCharDate.Enabled = False
+                    dtInvFrom.Enabled = False
+                End If
+
+            End If
+
+            ' The charge date is written only after the date-lock check above has run.
+            TxtDelvCharDate.Text = CDate(DtTemp.Rows(0)("DCDate")).ToString("dd/MM/yyyy")
+
+            txtCreatedUserId.Text = DtTemp.Rows(0)("EntUserID")
+            txtCreatedTime.Text = CDate(DtTemp.Rows(0)("EntTimestamp")).ToString("dd/MM/yyyy HH:mm:ss")
+
+            ' When ModUserID is null the modified fields are left as they were, not cleared.
+            If Not IsDBNull(DtTemp.Rows(0)("ModUserID")) Then
+                txtModUser.Text = DtTemp.Rows(0)("ModUserID")
+                txtModTime.Text = DtTemp.Rows(0)("ModTimestamp")
+            End If
+
+            ' Any status other than "Y" makes the document delete-only, including a null status,
+            ' which ToString turns into "".
+            If DtTemp.Rows(0)("Status").ToString <> "Y" Then
+                stateEntry = "delete"
+            End If
+
+            ' Rows and the invoiced flag are reset so a previously opened document leaves nothing
+            ' behind.
+            GridEntry.Rows.Clear()
+            AlreadyInvoiced = False
+            If DvTemp.Rows.Count > 0 Then
+                For i As Integer = 0 To DvTemp.Rows.Count - 1
+                    ' Rows are added in the same order as the detail table, so index i addresses
+                    ' the same line in both.
+                    GridEntry.Rows.Add()
+                    ' Every saved line is shown as checked.
+                    GridEntry.Rows(i).Cells("colCheck").Value = True
+                    GridEntry.Rows(i).Cells("colDONo").Value = DvTemp.Rows(i)("DONo")
+                    ' After the loop this holds the last line's DONo.
+                    DONoselected = DvTemp.Rows(i)("DONo")
+                    GridEntry.Rows(i).Cells("colDODate").Value = CDate(DvTemp.Rows(i)("DODate")).ToString("dd/MM/yyyy")
+                    If Not IsDBNull(DvTemp.Rows(i)("CommercialFlag")) Then
+                        GridEntry.Rows(i).Cells("colCommercialFlag").Value = DvTemp.Rows(i)("CommercialFlag")
+                    Else
+                        GridEntry.Rows(i).Cells("colCommercialFlag").Value = ""
+                    End If
+
+                    GridEntry.Rows(i).Cells("colSONo").Value = DvTemp.Rows(i)("SONo")
+                    GridEntry.Rows(i).Cells("colCustomer").Value = DvTemp.Rows(i)("CustomerCode") + " - " + DvTemp.Rows(i)("CustomerName")
+
+                    If Not IsDBNull(DvTemp.Rows(i)("HandlingClassCode")) Then
+                        GridEntry.Rows(i).Cells("colHandlingClass").Value = DvTemp.Rows(i)("HandlingClassCode") + " - " + DvTemp.Rows(i)("HandlingClassName")
+                    Else
+                        GridEntry.Rows(i).Cells("colHandlingClass").Value = ""
+                    End If
+
+                    If Not IsDBNull(DvTemp.Rows(i)("TaxCode")) Then
+                        GridEntry.Rows(i).Cells("colTax").Value = DvTemp.Rows(i)("TaxCode") + " - " + DvTemp.Rows(i)("TaxName")
+                    Else
+                        GridEntry.Rows(i).Cells("colTax").Value = ""
+                    End If
+
+                    If Not IsDBNull(DvTemp.Rows(i)("FacilityCode")) Then
+                        GridEntry.Rows(i).Cells("colFacility").Value = DvTemp.Rows(i)("FacilityCode") + " - " + DvTemp.Rows(i)("FacilityName")
+                    Else
+                        GridEntry.Rows(i).Cells("colFacility").Value = ""
+                    End If
+
+                    If Not IsDBNull(DvTemp.Rows(i)("LocationCode")) Then
+                        GridEntry.Rows(i).Cells("colLocation").Value = DvTemp.Rows(i)("LocationCode") + " - " + DvTemp.Rows(i)("LocationName")
+                    Else
+                        GridEntry.Rows(i).Cells("colLocation").Value = ""
+                    End If
+
+                    If Not IsDBNull(DvTemp.Rows(i)("PlantCode")) Then
+                        GridEntry.Rows(i).Cells("colPlant").Value = DvTemp.Rows(i)("PlantCode") + " - " + DvTemp.Rows(i)("PlantName")
+                    Else
+                        GridEntry.Rows(i).Cells("colPlant").Value = ""
+                    End If
+
+
+                    GridEntry.Rows(i).Cells("colCustPONo").Value = DvTemp.Rows(i)("CustPONo")
+                    If Not IsDBNull(DvTemp.Rows(i)("ProductNo")) Then
+                        GridEntry.Rows(i).Cells("colProdctNo").Value = DvTemp.Rows(i)("ProductNo")
+                    Else
+                        GridEntry.Rows(i).Cells("colProdctNo").Value = ""
+                    End If
+
+                    GridEntry.Rows(i).Cells("colPartNo").Value = DvTemp.Rows(i)("PartNo")
+                    GridEntry.Rows(i).Cells("colPartName").Value = DvTemp.Rows(i)("PartName")
+
+                    If Not IsDBNull(DvTemp.Rows(i)("Model")) Then
+                        GridEntry.Rows(i).Cells("colModel").Value = DvTemp.Rows(i)("Model")
+                    Else
+                        GridEntry.Rows(i).Cells("colModel").Value = ""
+                    End If
+
+                    If Not IsDBNull(DvTemp.Rows(i)("CommodityCode")) Then
+                        GridEntry.Rows(i).Cells("colCommodity").Value = DvTemp.Rows(i)("CommodityCode") + " - " + DvTemp.Rows(i)("CommodityName")
+                    Else
+                        GridEntry.Rows(i).Cells("colCommodity").Value = ""
+                    End If
+
+
+                    If Not IsDBNull(DvTemp.Rows(i)("SpecificationCode")) Then
+                        GridEntry.Rows(i).Cells("colSpec").Value = DvTemp.Rows(i)("SpecificationCode") + " - " + DvTemp.Rows(i)("SpecificationName")
+                        GridEntry.Rows(i).Cells("colSpecCd").Value = DvTemp.Rows(i)("SpecificationCode")
+                    Else
+                        GridEntry.Rows(i).Cells("colSpec").Value = ""
+                        GridEntry.Rows(i).Cells("colSpecCd").Value = ""
+                    End If
+
+                    ' And evaluates all three tests even for a null code. DBNull.ToString returns
+                    ' "", so no exception occurs. A blank or "-" coating code is shown as empty.
+                    If Not IsDBNull(DvTemp.Rows(i)("CoatingCode")) And DvTemp.Rows(i)("CoatingCode").ToString <> "" And DvTemp.Rows(i)("CoatingCode").ToString <> "-" Then
+                        GridEntry.Rows(i).Cells("colCoating").Value = DvTemp.Rows(i)("CoatingCode") + " - " + DvTemp.Rows(i)("CoatingName")
+                    Else
+                        GridEntry.Rows(i).Cells("colCoating").Value = ""
+                    End If
+
+                    If Not IsDBNull(DvTemp.Rows(i)("Oiling")) Then
+                        GridEntry.Rows(i).Cells("colOiling").Value = DvTemp.Rows(i)("Oiling")
+                    Else
+                        GridEntry.Rows(i).Cells("colOiling").Value = ""
+                    End If
+
+                    If Not IsDBNull(DvTemp.Rows(i)("Thick")) Then
+                        GridEntry.Rows(i).Cells("colThick").Value = DvTemp.Rows(i)("Thick")
+                    Else
+                        GridEntry.Rows(i).Cells("colThick").Value = ""
+                    End If
+
+                    If Not IsDBNull(DvTemp.Rows(i)("Width")) Then
+                        GridEntry.Rows(i).Cells("colWidth").Value = DvTemp.Rows(i)("Width")
+                    Else
+                        GridEntry.Rows(i).Cells("colWidth").Value = ""
+                    End If
+
+                    If Not IsDBNull(DvTemp.Rows(i)("Length1")) Then
+                        GridEntry.Rows(i).Cells("colLength1").Value = DvTemp.Rows(i)("Length1")
+                    Else
+                        GridEntry.Rows(i).Cells("colLength1").Value = ""
+                    End If
+
+                    If Not IsDBNull(DvTemp.Rows(i)("Length2")) Then
+                        GridEntry.Rows(i).Cells("colLength2").Value = DvTemp.Rows(i)("Length2")
+                    Else
+                        GridEntry.Rows(i).Cells("colLength2").Value = ""
+                    End If
+
+                    If Not IsDBNull(DvTemp.Rows(i)("UOM")) Then
+                        GridEntry.Rows(i).Cells("colUOM").Value = DvTemp.Rows(i)("UOM")
+                    Else
+                        GridEntry.Rows(i).Cells("colUOM").Value = ""
+                    End If
+
+
+                    GridEntry.Rows(i).Cells("colCase").Value = FormattingNoDecimalValue(DvTemp.Rows(i)("Case"), False, False)
+                    GridEntry.Rows(i).Cells("colQty").Value = FormattingNoDecimalValue(DvTemp.Rows(i)("Qty"), False, False)
+                    GridEntry.Rows(i).Cells("colWeight").Value = FormattingNoDecimalValue(DvTemp.Rows(i)("Weight"), False, False)
+
+                    ' DefaultCurrency is overwritten on every line, so the last line decides it. A
+                    ' line with no currency sets it to "IDR".
+                    If Not IsDBNull(DvTemp.Rows(i)("CurrencyCode")) Then
+                        GridEntry.Rows(i).Cells("colCurrency").Value = DvTemp.Rows(i)("CurrencyCode") + " - " + DvTemp.Rows(i)("CurrencyName")
+                        DefaultCurrency = DvTemp.Rows(i)("CurrencyCode")
+                    Else
+                        GridEntry.Rows(i).Cells("colCurrency").Value = ""
+                        DefaultCurrency = "IDR"
+                    End If
+                    GridEntry.Rows(i).Cells("colUnitPrice").Value = FormattingNoDecimalValue(DvTemp.Rows(i)("Price"), True, False)
+                    GridEntry.Rows(i).Cells("colAmount").Value = FormattingNoDecimalValue(DvTemp.Rows(i)("Amount"), False, True)
+                    If Not IsDBNull(DvTemp.Rows(i)("CustomerSection")) Then
+                        GridEntry.Rows(i).Cells("colCustSect").Value = DvTemp.Rows(i)("CustomerSection")
+                    Else
+                        GridEntry.Rows(i).Cells("colCustSect").Value = ""
+                    End If
+                    GridEntry.Rows(i).Cells("colDcSeqNo").Value = DvTemp.Rows(i)("DCSeqNo")
+                    If DvTemp.Rows(i)("CustSpecCode") Is DBNull.Value = False Then
+                        GridEntry.Rows(i).Cells("colCustSpec").Value = DvTemp.Rows(i)("CustSpecCode") + " - " + DvTemp.Rows(i)("CustSpecName")
+                    Else
+                        GridEntry.Rows(i).Cells("colCustSpec").Value = ""
+                    End If
+                    ' One line with a NextProcess value is enough to treat the whole document as
+                    ' invoiced.
+                    If Not IsDBNull(DvTemp.Rows(i)("NextProcess")) Then
+                        If AlreadyInvoiced = False Then
+                            AlreadyInvoiced = True
+                        End If
+                    End If
+
+                Next
+                ' The warning appears only while stateEntry still equals stateSearch. The void
+                ' check above runs first and may already have changed it.
+                If AlreadyInvoiced = True And stateEntry = stateSearch Then
+
+                    ShowMessageBox("ALREADYNEXT", "Delivery Charge", "have Sales Invoice.")
+                    stateEntry = "delete"
+                End If
+
+                ' This clears the selection highlight the grid places on its current row after
+                ' filling. It sits inside the row-count check because CurrentRow is Nothing for an
+                ' empty grid.
+                Me.GridEntry.CurrentRow.Selected = False
+
+            End If
+            ' The header Timestamp bytes are turned into text with the machine's default code
+            ' page. Any later comparison of timeStamp must use the same conversion to get the same
+            ' string.
+            timeStamp = System.Text.Encoding.Default.GetString(DtTemp.Rows(0)("Timestamp"))
+        End If
+
+    End Sub
+
+End Class
