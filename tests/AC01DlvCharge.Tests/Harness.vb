@@ -20,6 +20,12 @@ Friend NotInheritable Class Harness
                                            Next
                                        End Sub) With {.IsBackground = True}
         ui.Start()
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() StopDatabase()
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() StopDatabase()
+    End Sub
+
+    Private Shared Sub StopDatabase()
+        If server IsNot Nothing AndAlso Not server.HasExited Then server.Kill()
     End Sub
 
     Public Shared ReadOnly Property Forms As Global.AC01DlvCharge.My.MyProject.MyForms
@@ -36,7 +42,7 @@ Friend NotInheritable Class Harness
     ''' Starts a stand-in on a free port with the schema and sample data, and points the DAL at it.
     ''' </summary>
     Public Shared Sub StartDatabase()
-        If server IsNot Nothing AndAlso Not server.HasExited Then server.Kill()
+        StopDatabase()
         Dim root = IO.Path.GetFullPath(AppDomain.CurrentDomain.BaseDirectory)
         While Not IO.Directory.Exists(IO.Path.Combine(root, "stubs"))
             root = IO.Path.GetDirectoryName(root)
