@@ -34,7 +34,7 @@ Friend NotInheritable Class Harness
         End Get
     End Property
 
-    Public Shared Function Args(Optional ByVal admin As String = "Y", Optional ByVal flags As String = "YYYYN") As String()
+    Private Shared Function Args(ByVal admin As String, ByVal flags As String) As String()
         Return {"127.0.0.1," & Port, "AC01", "sa", "secret", "ADMIN", admin}.Concat(flags.Select(Function(c) c.ToString)).ToArray
     End Function
 
@@ -86,7 +86,7 @@ Friend NotInheritable Class Harness
                      End Try
                  End Sub)
         If Not finished.Wait(TimeSpan.FromSeconds(120)) Then Throw New TimeoutException("The UI thread did not finish.")
-        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+        If failure IsNot Nothing Then Throw New Exception(failure.ToString(), failure)
     End Sub
 
     Private Shared Sub AnswerMessageBoxes()
@@ -100,8 +100,8 @@ Friend NotInheritable Class Harness
     ''' Starts a fresh database, runs Main with the arguments and, once the search screen shows, the
     ''' steps; then closes the entry and search screens as a user would and lets Main return.
     ''' </summary>
-    Public Shared Sub RunProgram(ByVal steps As Action, Optional ByVal programArgs() As String = Nothing)
-        StartDatabase()
+    Public Shared Sub RunProgram(ByVal steps As Action, Optional ByVal admin As String = "Y", Optional ByVal flags As String = "YYYYN", Optional ByVal freshDatabase As Boolean = True)
+        If freshDatabase Then StartDatabase()
         Answer = DialogResult.Yes
         OnUi(Sub()
                  Dim failure As Exception = Nothing
@@ -120,7 +120,7 @@ Friend NotInheritable Class Harness
                                           End Sub
                  stepper.Start()
                  Try
-                     AppGlobals.Main(If(programArgs, Args()))
+                     AppGlobals.Main(Args(admin, flags))
                  Finally
                      stepper.Dispose()
                      Forms.frmEntry = Nothing
@@ -148,6 +148,28 @@ Friend NotInheritable Class Harness
     Public Shared Sub Raise(ByVal control As Control, ByVal method As String, ByVal e As EventArgs)
         control.GetType.GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType}, Nothing).Invoke(control, {e})
     End Sub
+
+    ''' <summary>
+    ''' Lets the message loop run until the condition holds or a second has passed.
+    ''' </summary>
+    Public Shared Sub Pump(ByVal condition As Func(Of Boolean))
+        Dim until = Now.AddSeconds(1)
+        While Not condition() AndAlso Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    ''' <summary>
+    ''' Double-clicks the search list's row of the charge, which opens it on the entry screen.
+    ''' </summary>
+    Public Shared Function Open(ByVal dcNo As String) As frmEntry
+        Dim search = Forms.frmSearch
+        search.btnSearch.PerformClick()
+        search.GridSearch.CurrentCell = search.GridSearch.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colDCNo").Value = dcNo).Cells("colDCNo")
+        Raise(search.GridSearch, "OnDoubleClick", EventArgs.Empty)
+        Return Forms.frmEntry
+    End Function
 
     Public Shared Sub PressEnter(ByVal control As Control)
         Raise(control, "OnKeyDown", New KeyEventArgs(Keys.Enter))
