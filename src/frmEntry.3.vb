@@ -135,9 +135,11 @@ Partial Public Class frmEntry
 
                             If Not IsNothing(CbUom.SelectedValue) And Not IsNothing(CbCurrency.SelectedValue) Then
                                 ' The combo items are read late-bound as data rows, with the
-                                ' display text in column 1.
-                                uom = CbUom.SelectedItem.row.itemarray(1)
-                                currency = CbCurrency.SelectedItem.row.itemarray(1)
+                                ' code in column 0 and the display text in column 1. The cells
+                                ' take "Code - Name" as FindNew writes them, since Save reads
+                                ' the code back with getCode.
+                                uom = CbUom.SelectedItem.row.itemarray(0) & " - " & CbUom.SelectedItem.row.itemarray(1)
+                                currency = CbCurrency.SelectedItem.row.itemarray(0) & " - " & CbCurrency.SelectedItem.row.itemarray(1)
                                 row.Cells("colUOM").Value = uom
                                 row.Cells("colCurrency").Value = currency
                             End If
@@ -259,15 +261,15 @@ Partial Public Class frmEntry
             Exit Sub
         End If
 
-        GetEdit(DCNumber)
         Dim dttimestamp As DataTable = ChargeApp.GetTimeStamp(DCNumber)
-        ' The stored timestamp comes back as bytes and is decoded with Encoding.Default so it can
-        ' be compared with the string captured when the record was loaded.
-        newTimeStamp = Encoding.Default.GetString(dttimestamp.Rows(0).Item("Timestamp"))
+        ' The stored timestamp comes back as bytes and is turned into hex text, as GetEdit does,
+        ' so it can be compared with the string captured when the record was loaded.
+        newTimeStamp = BitConverter.ToString(dttimestamp.Rows(0).Item("Timestamp"))
 
         ' A changed timestamp means another user saved the record since it was loaded, so the
-        ' delete is refused.
+        ' delete is refused. The charge is reloaded only after this check.
         If timeStamp.Equals(newTimeStamp) = True Then
+            GetEdit(DCNumber)
             Reply = MsgBox(msg.fGetSysMessage("DELETE", "", "YESNODEL"), vbQuestion + vbYesNo, msg.fGetmessageType("YESNODEL"))
             If Reply = vbYes Then
 

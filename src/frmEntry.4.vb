@@ -91,10 +91,10 @@ Partial Public Class frmEntry
             TxtUnitPrice.Enabled = False
         ElseIf stateEntry = stateEdit Then
             Dim tblTimestamp As DataTable = ChargeApp.GetTimeStamp(DCNumber)
-            Dim CurrentTimeStamp As String = System.Text.Encoding.Default.GetString(tblTimestamp.Rows(0)("Timestamp"))
+            Dim CurrentTimeStamp As String = BitConverter.ToString(tblTimestamp.Rows(0)("Timestamp"))
 
             ' Optimistic concurrency check. timeStamp must hold the value read when this charge
-            ' was loaded, decoded the same way with Encoding.Default. Otherwise every update ends
+            ' was loaded, turned into hex text the same way. Otherwise every update ends
             ' in MULTIUSER.
             If timeStamp.Equals(CurrentTimeStamp) Then
                 Dim varTmp As Decimal

@@ -250,10 +250,10 @@ Partial Public Class frmEntry
                 Me.GridEntry.CurrentRow.Selected = False
 
             End If
-            ' The header Timestamp bytes are turned into text with the machine's default code
-            ' page. Any later comparison of timeStamp must use the same conversion to get the same
-            ' string.
-            timeStamp = System.Text.Encoding.Default.GetString(DtTemp.Rows(0)("Timestamp"))
+            ' The header Timestamp bytes are turned into hex text, which keeps every byte (the
+            ' default encoding does not: under Mono it is UTF-8). Any later comparison of
+            ' timeStamp must use the same conversion to get the same string.
+            timeStamp = BitConverter.ToString(DtTemp.Rows(0)("Timestamp"))
         End If
 
     End Sub
