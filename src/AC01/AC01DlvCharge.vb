@@ -73,7 +73,7 @@ Namespace Global.AC01
         ''' </summary>
         Public Function saveheader(ByVal postPer As String, ByVal dcDate As String, ByVal doNo As String, ByVal doDate As String, ByVal handlingClass As String, ByVal customer As String, ByVal customerSection As String,
                                    ByVal custPONo As String, ByVal location As String, ByVal plant As String, ByVal status As String, ByVal userID As String, ByVal programID As String) As DataTable
-            Dim prefix As String = "DC" & ToDate(dcDate).ToString("yyMM")
+            Dim prefix As String = "DC" & CDate(ToDate(dcDate)).ToString("yyMM")
             Dim last As DataTable = dal.GetDataTable("SELECT MAX(DCNo) AS LastNo FROM ACT_DC WHERE DCNo LIKE @Prefix", DataAccessLayer.Param("@Prefix", prefix & "%"))
             Dim dcNo As String = prefix & (If(IsDBNull(last.Rows(0)("LastNo")), 0, CInt(Right(last.Rows(0)("LastNo"), 5))) + 1).ToString("00000")
             dal.runExecuteQuery("INSERT INTO ACT_DC (DCNo, " & ColumnList(HeaderColumns, "") & ", EntUserID, EntTimestamp) VALUES (@DCNo, " & ColumnList(HeaderColumns, "@") & ", @UserID, GETDATE())",
