@@ -137,26 +137,20 @@ Module Program
     End Function
 
     ''' <summary>
-    ''' One typed parameter value (TYPE_INFO, then the value) at position, which moves past it.
+    ''' One typed parameter value (TYPE_INFO, then the value) at position, which moves past it:
+    ''' int, datetime, decimal or nvarchar, the types SqlClient sends for the program's values.
     ''' </summary>
     Private Function ReadValue(ByVal data() As Byte, ByRef position As Integer) As Object
         Dim type = data(position)
         position += 1
         Select Case type
-            Case &H26, &H68, &H6D, &H6E, &H6F
+            Case &H26, &H6F
                 Dim length = data(position + 1)
                 position += 2 + length
                 If length = 0 Then Return DBNull.Value
                 Dim at = position - length
-                Select Case type
-                    Case &H26 : Return If(length = 8, BitConverter.ToInt64(data, at), If(length = 4, BitConverter.ToInt32(data, at), If(length = 2, CInt(BitConverter.ToInt16(data, at)), CInt(data(at)))))
-                    Case &H68 : Return data(at) <> 0
-                    Case &H6D : Return If(length = 8, BitConverter.ToDouble(data, at), CDbl(BitConverter.ToSingle(data, at)))
-                    Case &H6E : Return If(length = 8, (CLng(BitConverter.ToInt32(data, at)) << 32 Or BitConverter.ToUInt32(data, at + 4)), BitConverter.ToInt32(data, at)) / 10000D
-                    Case Else
-                        If length = 4 Then Return New Date(1900, 1, 1).AddDays(BitConverter.ToUInt16(data, at)).AddMinutes(BitConverter.ToUInt16(data, at + 2))
-                        Return New Date(1900, 1, 1).AddDays(BitConverter.ToInt32(data, at)).AddMilliseconds(Math.Round(BitConverter.ToUInt32(data, at + 4) / 0.3))
-                End Select
+                If type = &H6F Then Return New Date(1900, 1, 1).AddDays(BitConverter.ToInt32(data, at)).AddMilliseconds(Math.Round(BitConverter.ToUInt32(data, at + 4) / 0.3))
+                Return If(length = 8, BitConverter.ToInt64(data, at), If(length = 4, BitConverter.ToInt32(data, at), If(length = 2, CInt(BitConverter.ToInt16(data, at)), CInt(data(at)))))
             Case &H6A, &H6C
                 Dim scale = data(position + 2)
                 Dim length = data(position + 3)
@@ -165,9 +159,9 @@ Module Program
                 Dim digits(11) As Byte
                 Array.Copy(data, position - length + 1, digits, 0, Math.Min(12, length - 1))
                 Return New Decimal(BitConverter.ToInt32(digits, 0), BitConverter.ToInt32(digits, 4), BitConverter.ToInt32(digits, 8), data(position - length) = 0, scale)
-            Case &HE7, &HEF, &HA7, &HAF, &HA5, &HAD
+            Case &HE7
                 Dim maxLength = BitConverter.ToUInt16(data, position)
-                position += If(type = &HA5 OrElse type = &HAD, 2, 7)
+                position += 7
                 Dim bytes As New IO.MemoryStream
                 If maxLength = &HFFFF Then
                     If BitConverter.ToUInt64(data, position) = ULong.MaxValue Then
@@ -188,8 +182,7 @@ Module Program
                     bytes.Write(data, position, length)
                     position += length
                 End If
-                If type = &HA5 OrElse type = &HAD Then Return bytes.ToArray
-                Return If(type = &HE7 OrElse type = &HEF, Encoding.Unicode, Encoding.GetEncoding(28591)).GetString(bytes.ToArray)
+                Return Encoding.Unicode.GetString(bytes.ToArray)
         End Select
         Throw New NotSupportedException("Parameter type 0x" & type.ToString("X2") & " is not supported by the stand-in.")
     End Function
@@ -291,7 +284,7 @@ Public Class Tokens
 
     ''' <summary>
     ''' COLMETADATA and a ROW token a row. Each column takes one type from its values: int, bigint,
-    ''' float, datetime, varbinary, bit or nvarchar.
+    ''' float, datetime, varbinary or nvarchar.
     ''' </summary>
     Public Sub Rows(ByVal result As StatementResult)
         Dim types = Enumerable.Range(0, result.Columns.Count).Select(Function(i) ColumnType(result, i)).ToArray
@@ -305,7 +298,6 @@ Public Class Tokens
                 Case "bigint" : writer.Write({&H26, 8})
                 Case "float" : writer.Write({&H6D, 8})
                 Case "datetime" : writer.Write({&H6F, 8})
-                Case "bit" : writer.Write({&H68, 1})
                 Case "varbinary" : writer.Write({&HA5, &H40, &H1F})
                 Case Else
                     writer.Write({&HE7, &H40, &H1F})
@@ -325,7 +317,6 @@ Public Class Tokens
                     Case "int" : writer.Write(CByte(4)) : writer.Write(Convert.ToInt32(value))
                     Case "bigint" : writer.Write(CByte(8)) : writer.Write(Convert.ToInt64(value))
                     Case "float" : writer.Write(CByte(8)) : writer.Write(Convert.ToDouble(value))
-                    Case "bit" : writer.Write(CByte(1)) : writer.Write(CByte(If(value, 1, 0)))
                     Case "datetime"
                         Dim time As Date = value
                         writer.Write(CByte(8))
@@ -355,7 +346,7 @@ Public Class Tokens
             Dim type = If(TypeOf value Is Integer OrElse TypeOf value Is Short OrElse TypeOf value Is Byte, "int",
                        If(TypeOf value Is Long, If(value >= Integer.MinValue AndAlso value <= Integer.MaxValue, "int", "bigint"),
                        If(TypeOf value Is Double OrElse TypeOf value Is Single OrElse TypeOf value Is Decimal, "float",
-                       If(TypeOf value Is Date, "datetime", If(TypeOf value Is Byte(), "varbinary", If(TypeOf value Is Boolean, "bit", "nvarchar"))))))
+                       If(TypeOf value Is Date, "datetime", If(TypeOf value Is Byte(), "varbinary", "nvarchar")))))
             If found Is Nothing OrElse found = type Then
                 found = type
             ElseIf numbers.Contains(found) AndAlso numbers.Contains(type) Then
