@@ -2,15 +2,14 @@
 
 ''' <summary>
 ''' Runs the program as its users start it: a fresh SQL Server stand-in (stubs/SqlServer) for each
-''' run, then Main with the eleven arguments on one UI thread. Every message box is answered at once
-''' (Answer) and recorded in Messages as "TYPE: text", so no test waits on a dialog.
+''' run, then Main with the eleven arguments on one UI thread. Every message box is closed at once
+''' with Yes and recorded in Messages as "TYPE: text", so no test waits on a dialog.
 ''' </summary>
 Friend NotInheritable Class Harness
     Private Shared ReadOnly work As New Concurrent.BlockingCollection(Of Action)
     Private Shared server As Diagnostics.Process
     Public Shared Port As Integer
     Public Shared ReadOnly Messages As New List(Of String)
-    Public Shared Answer As DialogResult = DialogResult.Yes
 
     Shared Sub New()
         Dim ui As New Threading.Thread(Sub()
@@ -92,7 +91,7 @@ Friend NotInheritable Class Harness
     Private Shared Sub AnswerMessageBoxes()
         For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible).ToList
             Messages.Add(box.Text & ": " & box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
-            box.DialogResult = Answer
+            box.DialogResult = DialogResult.Yes
         Next
     End Sub
 
@@ -102,7 +101,6 @@ Friend NotInheritable Class Harness
     ''' </summary>
     Public Shared Sub RunProgram(ByVal steps As Action, Optional ByVal admin As String = "Y", Optional ByVal flags As String = "YYYYN", Optional ByVal freshDatabase As Boolean = True)
         If freshDatabase Then StartDatabase()
-        Answer = DialogResult.Yes
         OnUi(Sub()
                  Dim failure As Exception = Nothing
                  Dim started = False
