@@ -1003,4 +1003,24 @@ Module AppGlobals
         Return strReturn
     End Function
 
+    ''' <summary>
+    ''' Mono's DateTimePicker raises DropDown but never CloseUp, and gives focus back to the picker
+    ''' when its calendar closes. Under Mono only, that return of focus raises CloseUp, so the forms'
+    ''' CloseUp handlers run as they do on Windows.
+    ''' </summary>
+    Public Sub RaiseCloseUpUnderMono(ByVal ParamArray pickers() As DateTimePicker)
+        If Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
+        Dim onCloseUp = GetType(DateTimePicker).GetMethod("OnCloseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For Each picker In pickers
+            Dim dropped = False
+            AddHandler picker.DropDown, Sub() dropped = True
+            AddHandler picker.GotFocus, Sub()
+                                            If dropped Then
+                                                dropped = False
+                                                onCloseUp.Invoke(picker, {EventArgs.Empty})
+                                            End If
+                                        End Sub
+        Next
+    End Sub
+
 End Module

@@ -17,6 +17,7 @@ Partial Public Class frmEntry
         Timer1.Start()
         lblUserName.Text = ChargeApp.getUsername(strUserLogin)
         comboboxBinding()
+        RaiseCloseUpUnderMono(dtInvFrom, DateTimePicker1, DateTimePicker2)
         btnFlag(Me)
         validateForm = True
         ' A new entry starts with cleared fields and blank charge date, year and month.

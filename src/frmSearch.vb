@@ -20,6 +20,7 @@ Public Class frmSearch
         CbPostPeriod.SelectedValue = ""
         CbHandClass.SelectedValue = ""
         CbCustomer.SelectedValue = ""
+        RaiseCloseUpUnderMono(DateTimePicker1, DateTimePicker2)
 
     End Sub
     Sub bindCombobox()

@@ -216,19 +216,26 @@ Public Class EntryTests
         Harness.RunProgram(Sub()
                                Dim search = Harness.Forms.frmSearch
                                search.TxtDelvDateTo.Text = "03/12/2026"
-                               search.DateTimePicker1.Value = New Date(2026, 12, 5)
-                               Harness.Raise(search.DateTimePicker1, "OnCloseUp", EventArgs.Empty)
+                               Pick(search.DateTimePicker1, New Date(2026, 12, 5))
                                Assert.Equal("05/12/2026", search.TxtDelvDateFrom.Text)
                                Assert.Equal("/  /", search.TxtDelvDateTo.Text.Trim)
-                               search.DateTimePicker2.Value = New Date(2026, 12, 20)
-                               Harness.Raise(search.DateTimePicker2, "OnCloseUp", EventArgs.Empty)
+                               Pick(search.DateTimePicker2, New Date(2026, 12, 20))
                                Assert.Equal("20/12/2026", search.TxtDelvDateTo.Text)
                                search.btnNew.PerformClick()
                                Dim entry = Harness.Forms.frmEntry
-                               entry.dtInvFrom.Value = New Date(2026, 12, 7)
-                               Harness.Raise(entry.dtInvFrom, "OnCloseUp", EventArgs.Empty)
+                               Pick(entry.dtInvFrom, New Date(2026, 12, 7))
                                Assert.Equal({"07/12/2026", "26", "12"}, {entry.TxtDelvCharDate.Text, entry.CbDelvChargYearNo.Text, entry.CbDelvChargMonthNo.Text})
                            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Picks a day as Mono's picker does it: the calendar drops down, the day becomes the value,
+    ''' and focus comes back to the picker as the calendar closes.
+    ''' </summary>
+    Private Shared Sub Pick(ByVal picker As DateTimePicker, ByVal day As Date)
+        Harness.Raise(picker, "OnDropDown", EventArgs.Empty)
+        picker.Value = day
+        Harness.Raise(picker, "OnGotFocus", EventArgs.Empty)
     End Sub
 
     <Fact>
