@@ -854,7 +854,11 @@ Module AppGlobals
                 Return False
             Else
                 If strDateEntry.Length = 10 And Not stateEntry = "search" Then
-                    dt = DateTime.ParseExact(strDateEntry, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+                    If Not DateTime.TryParseExact(strDateEntry, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, dt) Then
+                        textFieldName.Text = ""
+                        ShowMessageBox("INVALIDDATE", strName)
+                        Return False
+                    End If
                     ' The program ID is this assembly's name, and the date is sent as yyyy/MM/dd.
                     ' Only a complete 10-character entry is checked, and never while stateEntry is
                     ' "search".

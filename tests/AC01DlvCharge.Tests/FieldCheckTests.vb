@@ -22,12 +22,15 @@ Public Class FieldCheckTests
                                entry.TxtDelvCharDate.Text = "32/12/2026"
                                Harness.PressEnter(entry.TxtDelvCharDate)
                                Assert.Equal("/  /", entry.TxtDelvCharDate.Text.Trim)
+                               entry.TxtDelvCharDate.Text = "31/11/2026"
+                               Harness.PressEnter(entry.TxtDelvCharDate)
+                               Assert.Equal("/  /", entry.TxtDelvCharDate.Text.Trim)
                                entry.TxtDelvCharDate.Text = "15/11/2026"
                                Harness.PressEnter(entry.TxtDelvCharDate)
                                Harness.PressEnter(entry.CbPostPeriod)
                                entry.TxtUnitPrice.Text = "12a"
                                Harness.PressEnter(entry.TxtUnitPrice)
-                               Assert.Equal({"WARNING: W003 - Delivery Charge Date is not a valid date (dd/MM/yyyy).", "WARNING: W004 - The date is outside the open posting periods.",
+                               Assert.Equal({"WARNING: W003 - Delivery Charge Date is not a valid date (dd/MM/yyyy).", "WARNING: W003 - Delivery Charge Date is not a valid date (dd/MM/yyyy).", "WARNING: W004 - The date is outside the open posting periods.",
                                              "WARNING: W002 - Post Period must be filled in.", "WARNING: W005 - Please enter a number."}, Harness.Messages)
                            End Sub)
     End Sub
