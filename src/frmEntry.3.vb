@@ -31,6 +31,8 @@ Partial Public Class frmEntry
         ' an empty grid.
         If CbUom.SelectedIndex > -1 And CbCurrency.SelectedIndex > -1 And TxtUnitPrice.Text.Length > 0 Then
             If TxtUnitPrice.Text.Length > 0 And IsNumericOnly(TxtUnitPrice.Text) Then
+                ' The entered price is kept here, since a non-commercial row below resets the box.
+                Dim enteredPrice As String = TxtUnitPrice.Text
                 ' Apply-all prices every ticked row and leaves the UOM and currency columns
                 ' unchanged. The other path prices only rows that are both selected and ticked.
                 If ChkApplyAll.Checked Then
@@ -40,19 +42,19 @@ Partial Public Class frmEntry
                             If dttCommFlag.Rows.Count > 0 Then
 
                                 ' A non-commercial order forces a zero price, and the price box is
-                                ' reset to 0 as well, so every later ticked row in this pass also
-                                ' reads a zero price.
+                                ' reset to 0 as well; later ticked rows in this pass still take the
+                                ' entered price.
                                 If dttCommFlag.Rows(0).Item("CommercialFlag").ToString = "N" Then
                                     unitprice = 0
                                     TxtUnitPrice.Text = 0
                                     ShowMessageBox("COMMONMSG", "The price is zero", "SO commercial flag is Non Commercial (N).")
 
                                 Else
-                                    unitprice = TxtUnitPrice.Text
+                                    unitprice = enteredPrice
                                 End If
 
                             Else
-                                unitprice = TxtUnitPrice.Text
+                                unitprice = enteredPrice
                             End If
 
                             unit = CDec(GridEntry.Rows(rowindex).Cells("colWeight").Value)
@@ -110,11 +112,11 @@ Partial Public Class frmEntry
                                     ShowMessageBox("COMMONMSG", "The price is zero", "SO commercial flag is Non Commercial (N).")
 
                                 Else
-                                    unitprice = TxtUnitPrice.Text
+                                    unitprice = enteredPrice
                                 End If
 
                             Else
-                                unitprice = TxtUnitPrice.Text
+                                unitprice = enteredPrice
                             End If
 
                             unit = CDec(row.Cells("colWeight").Value)

@@ -1,6 +1,6 @@
 -- Sample data of the SQL Server stand-in (not part of the product): one user, open posting
--- periods, masters, delivery orders across two customers (DO0006 on a non-commercial sales
--- order), and two charges, the first already on a sales invoice.
+-- periods, masters, delivery orders across two customers (DO0006 with its first line on a
+-- non-commercial sales order), and two charges, the first already on a sales invoice.
 INSERT INTO SYS_User (UserID, FullName) VALUES ('ADMIN', 'Administrator'), ('STAFF01', 'Budi Santoso');
 INSERT INTO SYS_Setting (SettingCode, SettingValue) VALUES ('UNFREEZE', 'Y');
 INSERT INTO MST_PostingPeriod (ProgramID, PostPer, Status) VALUES
@@ -35,7 +35,8 @@ INSERT INTO ACT_DO_Detail (DONo, DOSeqNo, SONo, TaxCode, FacilityCode, ProductNo
     ('DO0003', 1, 'SO0003', NULL, NULL, 'PRD04', 'PN300', 'Sample sheet', NULL, NULL, NULL, NULL, NULL, NULL, 0.8, 600, 900, NULL, 'SH', 1, 10, 35, 'IDR', 5000, 50000),
     ('DO0004', 1, 'SO0003', 'PPN', NULL, 'PRD05', 'PN400', 'Cover', NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, 'PC', 4, 400, 800, 'IDR', 25000, 100000),
     ('DO0005', 1, 'SO0001', 'PPN', NULL, 'PRD06', 'PN500', 'Frame', NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, 'KG', 1, 20, 500, 'IDR', 800, 400000),
-    ('DO0006', 1, 'SO0002', NULL, NULL, 'PRD07', 'PN600', 'Sample frame', NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, 'KG', 1, 5, 100, 'IDR', 800, 80000);
+    ('DO0006', 1, 'SO0002', NULL, NULL, 'PRD07', 'PN600', 'Sample frame', NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, 'KG', 1, 5, 100, 'IDR', 800, 80000),
+    ('DO0006', 2, 'SO0001', NULL, NULL, 'PRD07', 'PN601', 'Frame', NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, 'KG', 1, 10, 200, 'IDR', 800, 160000);
 INSERT INTO ACT_DC (DCNo, PostPer, DCDate, DONo, DODate, HandlingClassCode, CustomerCode, CustomerSection, CustPONo, LocationCode, PlantCode, Status, ProgramID, EntUserID, EntTimestamp) VALUES
     ('DC261200001', '202612', '2026-12-04', 'DO0004', '2026-12-04', 'B', 'C002', NULL, 'PO2002', 'L01', 'P1', 'Y', 'AC01DlvCharge', 'ADMIN', '2026-12-04 09:00:00.000'),
     ('DC261200002', '202612', '2026-12-05', 'DO0005', '2026-12-05', 'A', 'C002', NULL, 'PO2003', 'L01', 'P1', 'Y', 'AC01DlvCharge', 'ADMIN', '2026-12-05 09:00:00.000');

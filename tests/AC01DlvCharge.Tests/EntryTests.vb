@@ -117,8 +117,12 @@ Public Class EntryTests
                                FindAndTick(entry, 2)
                                Apply(entry, "50")
                                Assert.Equal({"100.00", "60.00"}, Column(entry, "colAmount"))
+                               FindAndTick(entry, 4)
+                               Apply(entry, "10")
+                               Assert.Equal({"0", "2,000"}, Column(entry, "colAmount"))
                            End Sub)
-        Assert.Equal({"WARNING: W006 - The price is zero SO commercial flag is Non Commercial (N).", "WARNING: W006 - The Price cannot applied  ProductNo and Customer PO No are different."}, Harness.Messages.Where(Function(m) m.Contains("W006")))
+        Assert.Equal({"WARNING: W006 - The price is zero SO commercial flag is Non Commercial (N).", "WARNING: W006 - The Price cannot applied  ProductNo and Customer PO No are different.",
+                      "WARNING: W006 - The price is zero SO commercial flag is Non Commercial (N)."}, Harness.Messages.Where(Function(m) m.Contains("W006")))
     End Sub
 
     <Fact>
