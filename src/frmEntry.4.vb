@@ -289,11 +289,14 @@ Partial Public Class frmEntry
             End If
 
             Dim strDcSeqno As String = GridEntry.CurrentRow.Cells("colDcSeqNo").Value.ToString
-            ' Lines already invoiced cannot be repriced. This handler never re-enables the price
-            ' box or Apply, so they stay locked after moving to another row.
+            ' Lines already invoiced cannot be repriced. Moving on to a line that is not invoiced
+            ' opens the price box and Apply again.
             If CheckStatusInvoice(DCNumber, strDcSeqno) = True Then
                 TxtUnitPrice.ReadOnly = True
                 btnApply.Enabled = False
+            Else
+                TxtUnitPrice.ReadOnly = False
+                btnApply.Enabled = True
             End If
         End If
     End Sub

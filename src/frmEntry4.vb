@@ -42,10 +42,11 @@ Partial Public Class frmEntry
             TxtDelvChargNo.Text = DCNo.Substring(6, 5)
 
             If DvTemp.Rows.Count > 0 Then
-                ' This compares against whatever TxtDelvCharDate held before the header date is
-                ' loaded below. It must stay ahead of that assignment, or it would compare against
-                ' the document's own date.
-                If CDate(DvTemp.Rows(0)("DODate")).ToString("dd/MM/yyyy") < TxtDelvCharDate.Text Then
+                ' This compares, as dates, against whatever TxtDelvCharDate held before the header
+                ' date is loaded below. It must stay ahead of that assignment, or it would compare
+                ' against the document's own date.
+                Dim shownDate As Date
+                If Date.TryParseExact(TxtDelvCharDate.Text, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, shownDate) AndAlso CDate(DvTemp.Rows(0)("DODate")).Date < shownDate Then
                     TxtDelvCharDate.Enabled = False
                     dtInvFrom.Enabled = False
                 End If

@@ -128,13 +128,21 @@ Public Class EntryTests
     <Fact>
     Public Sub Edit_reprices_and_updates_the_charge()
         Harness.RunProgram(Sub()
+                               Harness.Execute("UPDATE ACT_DC SET DCDate = '2027-01-03' WHERE DCNo = 'DC261200002'")
+                               Harness.Execute("INSERT INTO ACT_DC_Detail (DCNo, DCSeqNo, SONo, PartNo, PartName, [Case], Qty, Weight, Price, Amount, Status, ProgramID, EntUserID, EntTimestamp) VALUES ('DC261200002', 2, 'SO0001', 'PN501', 'Frame', 1, 10, 250, 800, 200000, 'Y', 'AC01DlvCharge', 'ADMIN', '2026-12-05 09:00:00.000')")
                                Dim entry = EditCharge("DC261200002")
+                               Assert.False(entry.TxtDelvCharDate.Enabled)
+                               Harness.Execute("INSERT INTO ACT_SlsInv_Detail (SlsInvNo, SlsInvSeqNo, DCNo, DCSeqNo, Status) VALUES ('SI261200002', 1, 'DC261200002', 2, 'Y')")
+                               entry.GridEntry.CurrentCell = entry.GridEntry.Rows(1).Cells("colDONo")
+                               Assert.False(entry.btnApply.Enabled)
+                               entry.GridEntry.CurrentCell = entry.GridEntry.Rows(0).Cells("colDONo")
+                               Assert.True(entry.btnApply.Enabled)
                                Apply(entry, "900")
                                entry.btnSave.PerformClick()
                                Assert.Contains("INFORMATION: I004 - Data has been updated.", Harness.Messages)
                                Assert.False(entry.btnSave.Enabled)
                            End Sub)
-        Assert.Equal(New Object() {"KG", "IDR", 900.0, 450000.0, "ADMIN"}, Harness.Query("SELECT UOM, CurrencyCode, Price, Amount, ModUserID FROM ACT_DC_Detail WHERE DCNo = 'DC261200002'").Rows(0).ItemArray)
+        Assert.Equal(New Object() {"KG", "IDR", 900.0, 450000.0, "ADMIN"}, Harness.Query("SELECT UOM, CurrencyCode, Price, Amount, ModUserID FROM ACT_DC_Detail WHERE DCNo = 'DC261200002' AND DCSeqNo = 1").Rows(0).ItemArray)
     End Sub
 
     <Fact>
