@@ -217,8 +217,8 @@ Partial Public Class frmEntry
         Me.TxtDelvDateFrom.Text = Me.DateTimePicker1.Value.ToString("dd'/'MM'/'yyyy")
         ' "/  /" is treated as an empty To date. Only a filled-in To date is parsed and compared.
         If TxtDelvDateTo.Text.Trim <> "/  /" Then
-            Dim dtFrom As DateTime = DateTime.ParseExact(TxtDelvDateFrom.Text.Trim, "dd/MM/yyyy", CultureInfo.CurrentCulture)
-            Dim dtTo As DateTime = DateTime.ParseExact(TxtDelvDateTo.Text.Trim, "dd/MM/yyyy", CultureInfo.CurrentCulture)
+            Dim dtFrom As DateTime = DateTime.ParseExact(TxtDelvDateFrom.Text.Trim, "dd/MM/yyyy", CultureInfo.InvariantCulture)
+            Dim dtTo As DateTime = DateTime.ParseExact(TxtDelvDateTo.Text.Trim, "dd/MM/yyyy", CultureInfo.InvariantCulture)
             If DateTime.Compare(dtTo, dtFrom) < 0 Then
                 TxtDelvDateTo.Clear()
             End If

@@ -262,8 +262,8 @@ Public Class frmSearch
         ' An empty masked box reads "  /  /", which trims to "/  /", so the range check only runs
         ' once a To date has been entered.
         If Not TxtDelvDateTo.Text.Trim = "/  /" Then
-            Dim DateFromStr As DateTime = DateTime.ParseExact(TxtDelvDateFrom.Text.Trim, "dd/MM/yyyy", System.Globalization.CultureInfo.CurrentCulture)
-            Dim DateToStr As DateTime = DateTime.ParseExact(TxtDelvDateTo.Text.Trim, "dd/MM/yyyy", System.Globalization.CultureInfo.CurrentCulture)
+            Dim DateFromStr As DateTime = DateTime.ParseExact(TxtDelvDateFrom.Text.Trim, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+            Dim DateToStr As DateTime = DateTime.ParseExact(TxtDelvDateTo.Text.Trim, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
             Dim DateCompare = DateTime.Compare(DateToStr, DateFromStr)
 
             ' A To date earlier than the new From date is cleared rather than kept as an empty
