@@ -266,10 +266,10 @@ Partial Public Class frmEntry
         Dim dttimestamp As DataTable = ChargeApp.GetTimeStamp(DCNumber)
         ' The stored timestamp comes back as bytes and is turned into hex text, as GetEdit does,
         ' so it can be compared with the string captured when the record was loaded.
-        newTimeStamp = BitConverter.ToString(dttimestamp.Rows(0).Item("Timestamp"))
+        If dttimestamp.Rows.Count > 0 Then newTimeStamp = BitConverter.ToString(dttimestamp.Rows(0).Item("Timestamp"))
 
-        ' A changed timestamp means another user saved the record since it was loaded, so the
-        ' delete is refused. The charge is reloaded only after this check.
+        ' A changed or missing timestamp means another user saved or removed the record since it
+        ' was loaded, so the delete is refused. The charge is reloaded only after this check.
         If timeStamp.Equals(newTimeStamp) = True Then
             GetEdit(DCNumber)
             Reply = MsgBox(msg.fGetSysMessage("DELETE", "", "YESNODEL"), vbQuestion + vbYesNo, msg.fGetmessageType("YESNODEL"))

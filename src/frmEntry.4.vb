@@ -91,11 +91,11 @@ Partial Public Class frmEntry
             TxtUnitPrice.Enabled = False
         ElseIf stateEntry = stateEdit Then
             Dim tblTimestamp As DataTable = ChargeApp.GetTimeStamp(DCNumber)
-            Dim CurrentTimeStamp As String = BitConverter.ToString(tblTimestamp.Rows(0)("Timestamp"))
+            Dim CurrentTimeStamp As String = If(tblTimestamp.Rows.Count > 0, BitConverter.ToString(tblTimestamp.Rows(0)("Timestamp")), Nothing)
 
             ' Optimistic concurrency check. timeStamp must hold the value read when this charge
-            ' was loaded, turned into hex text the same way. Otherwise every update ends
-            ' in MULTIUSER.
+            ' was loaded, turned into hex text the same way. Otherwise, or when the charge is
+            ' gone, the update ends in MULTIUSER.
             If timeStamp.Equals(CurrentTimeStamp) Then
                 Dim varTmp As Decimal
                 For varX As Integer = 0 To GridEntry.Rows.Count - 1
