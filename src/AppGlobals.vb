@@ -290,7 +290,7 @@ Module AppGlobals
                                 If obj.Name = "btnCancel" Or obj.Name = "btnSave" Or obj.Name = "lblCancel" Or obj.Name = "lblSave" Then
                                     obj.Enabled = False
                                     obj.ForeColor = Color.Gray
-                                ElseIf obj.Name = "btnDelete" Or obj.Name = "lblDelete" Then
+                                ElseIf (obj.Name = "btnDelete" Or obj.Name = "lblDelete") And (flagDelete = "Y" Or flagSuperUser = "Y") Then
                                     obj.Enabled = True
                                     obj.ForeColor = Color.Black
                                 End If
@@ -664,15 +664,15 @@ Module AppGlobals
     End Function
 
     ''' <summary>
-    ''' Returns empty text when there is no hyphen; otherwise the second space-separated token,
-    ''' trimmed.
+    ''' Returns empty text when there is no hyphen; otherwise the text after the first hyphen,
+    ''' trimmed, so "C001 - Name" gives "Name".
     ''' </summary>
     Public Function getName(ByVal val As String)
         Dim count As Integer
 
         count = val.Split(New Char() {"-"c}).Count
         If (count > 1) Then
-            val = val.Split(New Char() {" "c}).GetValue(1)
+            val = val.Substring(val.IndexOf("-") + 1)
             val = val.Trim
             Return val
         End If
