@@ -1,6 +1,5 @@
 Imports System.Text
 Partial Public Class frmEntry
-    Inherits System.Windows.Forms.Form
 
     Private Sub btnApply_Click(sender As Object, e As EventArgs) Handles btnApply.Click
         Dim uom As String

@@ -1,5 +1,4 @@
 Partial Public Class frmEntry
-    Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -12,8 +11,6 @@ Partial Public Class frmEntry
             MyBase.Dispose(disposing)
         End Try
     End Sub
-
-    'Required by the Windows Form Designer
 
 #Region "Event Handlers"
 

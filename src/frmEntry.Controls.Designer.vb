@@ -1,5 +1,4 @@
 Partial Class frmEntry
-    Inherits System.Windows.Forms.Form
 
     Friend WithEvents pnlHeader As Panel
     Friend WithEvents Panel8 As Panel

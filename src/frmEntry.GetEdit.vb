@@ -1,5 +1,4 @@
 Partial Public Class frmEntry
-    Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Loads saved delivery-charge document DCNo into the form: header fields, audit fields and one

@@ -1,5 +1,4 @@
 Partial Class frmEntry
-    Inherits System.Windows.Forms.Form
 
     Friend WithEvents CbDONo As System.Windows.Forms.ComboBox
     Friend WithEvents Label15 As System.Windows.Forms.Label

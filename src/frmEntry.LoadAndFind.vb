@@ -1,5 +1,4 @@
 Partial Public Class frmEntry
-    Inherits Form
 
     ''' <summary>
     ''' Holds the DO No whose lines are ticked, or "" when none are. Only one DO can be ticked at a

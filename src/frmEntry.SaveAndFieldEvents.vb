@@ -1,7 +1,6 @@
 Imports AC01
 Imports System.Globalization
 Partial Public Class frmEntry
-    Inherits System.Windows.Forms.Form
 
 #Region "Save"
     Private Sub save()
