@@ -112,18 +112,18 @@ Module AppGlobals
 
         Else
 
-            strServerName = (args(0))
-            strDatabaseName = (args(1))
-            strUserDb = (args(2))
-            strPassDb = (args(3))
-            strUserLogin = (args(4))
-            strAdminStatus = (args(5))
+            strServerName = args(0)
+            strDatabaseName = args(1)
+            strUserDb = args(2)
+            strPassDb = args(3)
+            strUserLogin = args(4)
+            strAdminStatus = args(5)
 
-            flagRead = (args(6))
-            flagAdd = (args(7))
-            flagEdit = (args(8))
-            flagDelete = (args(9))
-            flagSuperUser = (args(10))
+            flagRead = args(6)
+            flagAdd = args(7)
+            flagEdit = args(8)
+            flagDelete = args(9)
+            flagSuperUser = args(10)
             ' The connection string must be built before SetConnectionString, because it reads the
             ' globals just assigned.
             ConnectionString = fTextConnectionString()
