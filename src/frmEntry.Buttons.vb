@@ -8,8 +8,8 @@ Partial Public Class frmEntry
         Dim unitprice As String
         Dim rowindex As Integer
         Dim amount As Decimal
-        Dim comm As Decimal
-        Dim unit As Decimal
+        Dim price As Decimal
+        Dim weight As Decimal
         Dim qty As Decimal
         Dim cases As Decimal
         If GridEntry.CurrentRow Is Nothing OrElse GridEntry.CurrentRow.Index < 0 Then
@@ -56,8 +56,8 @@ Partial Public Class frmEntry
                                 unitprice = enteredPrice
                             End If
 
-                            unit = CDec(GridEntry.Rows(rowindex).Cells("colWeight").Value)
-                            comm = CDec(unitprice)
+                            weight = CDec(GridEntry.Rows(rowindex).Cells("colWeight").Value)
+                            price = CDec(unitprice)
                             qty = CDec(GridEntry.Rows(rowindex).Cells("colQty").Value)
                             cases = CDec(GridEntry.Rows(rowindex).Cells("colCase").Value)
 
@@ -65,13 +65,13 @@ Partial Public Class frmEntry
                             ' turns kilograms into tonnes first (2500 kg at 40 per tonne gives
                             ' 100), SH uses quantity, and any other unit uses cases.
                             If uomCode = "KG" Then
-                                amount = (unit * comm)
+                                amount = (weight * price)
                             ElseIf uomCode = "MT" Then
-                                amount = (unit / 1000 * comm)
+                                amount = (weight / 1000 * price)
                             ElseIf uomCode = "SH" Then
-                                amount = (qty * comm)
+                                amount = (qty * price)
                             Else
-                                amount = (cases * comm)
+                                amount = (cases * price)
                             End If
 
                             ' CustomerPONo and ProductNo are kept on the form between clicks. The
@@ -118,19 +118,19 @@ Partial Public Class frmEntry
                                 unitprice = enteredPrice
                             End If
 
-                            unit = CDec(row.Cells("colWeight").Value)
-                            comm = CDec(unitprice)
+                            weight = CDec(row.Cells("colWeight").Value)
+                            price = CDec(unitprice)
                             qty = CDec(row.Cells("colQty").Value)
                             cases = CDec(row.Cells("colCase").Value)
 
                             If uomCode = "KG" Then
-                                amount = (unit * comm)
+                                amount = (weight * price)
                             ElseIf uomCode = "MT" Then
-                                amount = (unit / 1000 * comm)
+                                amount = (weight / 1000 * price)
                             ElseIf uomCode = "SH" Then
-                                amount = (qty * comm)
+                                amount = (qty * price)
                             Else
-                                amount = (cases * comm)
+                                amount = (cases * price)
                             End If
 
 

@@ -6,11 +6,11 @@ Partial Public Class frmEntry
     ''' already has a next process.
     ''' </summary>
     Public Sub GetEdit(ByVal DCNo As String)
-        Dim DtTemp As DataTable = ChargeApp.GetHeader(DCNo)
-        Dim DvTemp As DataTable = ChargeApp.GetDetail(DCNo)
+        Dim dtHeader As DataTable = ChargeApp.GetHeader(DCNo)
+        Dim dtDetail As DataTable = ChargeApp.GetDetail(DCNo)
 
         ' With no header row nothing on the form changes, and the detail table is never read.
-        If DtTemp.Rows.Count > 0 Then
+        If dtHeader.Rows.Count > 0 Then
             ' DataSource must be cleared before Items.Clear, because Items cannot be modified
             ' while a data source is bound.
             CbPostPeriod.DataSource = Nothing
@@ -31,7 +31,7 @@ Partial Public Class frmEntry
             CbDelvChargMonthNo.DisplayMember = "DisplayText"
             CbDelvChargMonthNo.ValueMember = "DisplayValue"
 
-            CbPostPeriod.SelectedValue = DtTemp.Rows(0)("PostPer")
+            CbPostPeriod.SelectedValue = dtHeader.Rows(0)("PostPer")
             ' DCNo must be at least 11 characters or Substring throws. For example, "AB240500012"
             ' gives year "24", month 5 and number "00012".
             CbDelvChargYearNo.SelectedValue = DCNo.Substring(2, 2)
@@ -40,12 +40,12 @@ Partial Public Class frmEntry
             CbDelvChargMonthNo.SelectedValue = CInt(DCNo.Substring(4, 2))
             TxtDelvChargNo.Text = DCNo.Substring(6, 5)
 
-            If DvTemp.Rows.Count > 0 Then
+            If dtDetail.Rows.Count > 0 Then
                 ' This compares, as dates, against whatever TxtDelvCharDate held before the header
                 ' date is loaded below. It must stay ahead of that assignment, or it would compare
                 ' against the document's own date.
                 Dim shownDate As Date
-                If Date.TryParseExact(TxtDelvCharDate.Text, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, shownDate) AndAlso CDate(DvTemp.Rows(0)("DODate")).Date < shownDate Then
+                If Date.TryParseExact(TxtDelvCharDate.Text, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, shownDate) AndAlso CDate(dtDetail.Rows(0)("DODate")).Date < shownDate Then
                     TxtDelvCharDate.Enabled = False
                     dtInvFrom.Enabled = False
                 End If
@@ -53,20 +53,20 @@ Partial Public Class frmEntry
             End If
 
             ' The charge date is written only after the date-lock check above has run.
-            TxtDelvCharDate.Text = CDate(DtTemp.Rows(0)("DCDate")).ToString("dd/MM/yyyy")
+            TxtDelvCharDate.Text = CDate(dtHeader.Rows(0)("DCDate")).ToString("dd/MM/yyyy")
 
-            txtCreatedUserId.Text = DtTemp.Rows(0)("EntUserID")
-            txtCreatedTime.Text = CDate(DtTemp.Rows(0)("EntTimestamp")).ToString("dd/MM/yyyy HH:mm:ss")
+            txtCreatedUserId.Text = dtHeader.Rows(0)("EntUserID")
+            txtCreatedTime.Text = CDate(dtHeader.Rows(0)("EntTimestamp")).ToString("dd/MM/yyyy HH:mm:ss")
 
             ' When ModUserID is null the modified fields are left as they were, not cleared.
-            If Not IsDBNull(DtTemp.Rows(0)("ModUserID")) Then
-                txtModUser.Text = DtTemp.Rows(0)("ModUserID")
-                txtModTime.Text = DtTemp.Rows(0)("ModTimestamp")
+            If Not IsDBNull(dtHeader.Rows(0)("ModUserID")) Then
+                txtModUser.Text = dtHeader.Rows(0)("ModUserID")
+                txtModTime.Text = dtHeader.Rows(0)("ModTimestamp")
             End If
 
             ' Any status other than "Y" makes the document delete-only, including a null status,
             ' which ToString turns into "".
-            If DtTemp.Rows(0)("Status").ToString <> "Y" Then
+            If dtHeader.Rows(0)("Status").ToString <> "Y" Then
                 stateEntry = "delete"
             End If
 
@@ -74,83 +74,83 @@ Partial Public Class frmEntry
             ' behind.
             GridEntry.Rows.Clear()
             AlreadyInvoiced = False
-            If DvTemp.Rows.Count > 0 Then
-                For i As Integer = 0 To DvTemp.Rows.Count - 1
+            If dtDetail.Rows.Count > 0 Then
+                For i As Integer = 0 To dtDetail.Rows.Count - 1
                     ' Rows are added in the same order as the detail table, so index i addresses
                     ' the same line in both.
                     GridEntry.Rows.Add()
                     ' Every saved line is shown as checked.
                     GridEntry.Rows(i).Cells("colCheck").Value = True
-                    GridEntry.Rows(i).Cells("colDONo").Value = DvTemp.Rows(i)("DONo")
+                    GridEntry.Rows(i).Cells("colDONo").Value = dtDetail.Rows(i)("DONo")
                     ' After the loop this holds the last line's DONo.
-                    DONoselected = DvTemp.Rows(i)("DONo")
-                    GridEntry.Rows(i).Cells("colDODate").Value = CDate(DvTemp.Rows(i)("DODate")).ToString("dd/MM/yyyy")
-                    If Not IsDBNull(DvTemp.Rows(i)("CommercialFlag")) Then
-                        GridEntry.Rows(i).Cells("colCommercialFlag").Value = DvTemp.Rows(i)("CommercialFlag")
+                    DONoselected = dtDetail.Rows(i)("DONo")
+                    GridEntry.Rows(i).Cells("colDODate").Value = CDate(dtDetail.Rows(i)("DODate")).ToString("dd/MM/yyyy")
+                    If Not IsDBNull(dtDetail.Rows(i)("CommercialFlag")) Then
+                        GridEntry.Rows(i).Cells("colCommercialFlag").Value = dtDetail.Rows(i)("CommercialFlag")
                     Else
                         GridEntry.Rows(i).Cells("colCommercialFlag").Value = ""
                     End If
 
-                    GridEntry.Rows(i).Cells("colSONo").Value = DvTemp.Rows(i)("SONo")
-                    GridEntry.Rows(i).Cells("colCustomer").Value = DvTemp.Rows(i)("CustomerCode") + " - " + DvTemp.Rows(i)("CustomerName")
+                    GridEntry.Rows(i).Cells("colSONo").Value = dtDetail.Rows(i)("SONo")
+                    GridEntry.Rows(i).Cells("colCustomer").Value = dtDetail.Rows(i)("CustomerCode") + " - " + dtDetail.Rows(i)("CustomerName")
 
-                    If Not IsDBNull(DvTemp.Rows(i)("HandlingClassCode")) Then
-                        GridEntry.Rows(i).Cells("colHandlingClass").Value = DvTemp.Rows(i)("HandlingClassCode") + " - " + DvTemp.Rows(i)("HandlingClassName")
+                    If Not IsDBNull(dtDetail.Rows(i)("HandlingClassCode")) Then
+                        GridEntry.Rows(i).Cells("colHandlingClass").Value = dtDetail.Rows(i)("HandlingClassCode") + " - " + dtDetail.Rows(i)("HandlingClassName")
                     Else
                         GridEntry.Rows(i).Cells("colHandlingClass").Value = ""
                     End If
 
-                    If Not IsDBNull(DvTemp.Rows(i)("TaxCode")) Then
-                        GridEntry.Rows(i).Cells("colTax").Value = DvTemp.Rows(i)("TaxCode") + " - " + DvTemp.Rows(i)("TaxName")
+                    If Not IsDBNull(dtDetail.Rows(i)("TaxCode")) Then
+                        GridEntry.Rows(i).Cells("colTax").Value = dtDetail.Rows(i)("TaxCode") + " - " + dtDetail.Rows(i)("TaxName")
                     Else
                         GridEntry.Rows(i).Cells("colTax").Value = ""
                     End If
 
-                    If Not IsDBNull(DvTemp.Rows(i)("FacilityCode")) Then
-                        GridEntry.Rows(i).Cells("colFacility").Value = DvTemp.Rows(i)("FacilityCode") + " - " + DvTemp.Rows(i)("FacilityName")
+                    If Not IsDBNull(dtDetail.Rows(i)("FacilityCode")) Then
+                        GridEntry.Rows(i).Cells("colFacility").Value = dtDetail.Rows(i)("FacilityCode") + " - " + dtDetail.Rows(i)("FacilityName")
                     Else
                         GridEntry.Rows(i).Cells("colFacility").Value = ""
                     End If
 
-                    If Not IsDBNull(DvTemp.Rows(i)("LocationCode")) Then
-                        GridEntry.Rows(i).Cells("colLocation").Value = DvTemp.Rows(i)("LocationCode") + " - " + DvTemp.Rows(i)("LocationName")
+                    If Not IsDBNull(dtDetail.Rows(i)("LocationCode")) Then
+                        GridEntry.Rows(i).Cells("colLocation").Value = dtDetail.Rows(i)("LocationCode") + " - " + dtDetail.Rows(i)("LocationName")
                     Else
                         GridEntry.Rows(i).Cells("colLocation").Value = ""
                     End If
 
-                    If Not IsDBNull(DvTemp.Rows(i)("PlantCode")) Then
-                        GridEntry.Rows(i).Cells("colPlant").Value = DvTemp.Rows(i)("PlantCode") + " - " + DvTemp.Rows(i)("PlantName")
+                    If Not IsDBNull(dtDetail.Rows(i)("PlantCode")) Then
+                        GridEntry.Rows(i).Cells("colPlant").Value = dtDetail.Rows(i)("PlantCode") + " - " + dtDetail.Rows(i)("PlantName")
                     Else
                         GridEntry.Rows(i).Cells("colPlant").Value = ""
                     End If
 
 
-                    GridEntry.Rows(i).Cells("colCustPONo").Value = DvTemp.Rows(i)("CustPONo")
-                    If Not IsDBNull(DvTemp.Rows(i)("ProductNo")) Then
-                        GridEntry.Rows(i).Cells("colProdctNo").Value = DvTemp.Rows(i)("ProductNo")
+                    GridEntry.Rows(i).Cells("colCustPONo").Value = dtDetail.Rows(i)("CustPONo")
+                    If Not IsDBNull(dtDetail.Rows(i)("ProductNo")) Then
+                        GridEntry.Rows(i).Cells("colProdctNo").Value = dtDetail.Rows(i)("ProductNo")
                     Else
                         GridEntry.Rows(i).Cells("colProdctNo").Value = ""
                     End If
 
-                    GridEntry.Rows(i).Cells("colPartNo").Value = DvTemp.Rows(i)("PartNo")
-                    GridEntry.Rows(i).Cells("colPartName").Value = DvTemp.Rows(i)("PartName")
+                    GridEntry.Rows(i).Cells("colPartNo").Value = dtDetail.Rows(i)("PartNo")
+                    GridEntry.Rows(i).Cells("colPartName").Value = dtDetail.Rows(i)("PartName")
 
-                    If Not IsDBNull(DvTemp.Rows(i)("Model")) Then
-                        GridEntry.Rows(i).Cells("colModel").Value = DvTemp.Rows(i)("Model")
+                    If Not IsDBNull(dtDetail.Rows(i)("Model")) Then
+                        GridEntry.Rows(i).Cells("colModel").Value = dtDetail.Rows(i)("Model")
                     Else
                         GridEntry.Rows(i).Cells("colModel").Value = ""
                     End If
 
-                    If Not IsDBNull(DvTemp.Rows(i)("CommodityCode")) Then
-                        GridEntry.Rows(i).Cells("colCommodity").Value = DvTemp.Rows(i)("CommodityCode") + " - " + DvTemp.Rows(i)("CommodityName")
+                    If Not IsDBNull(dtDetail.Rows(i)("CommodityCode")) Then
+                        GridEntry.Rows(i).Cells("colCommodity").Value = dtDetail.Rows(i)("CommodityCode") + " - " + dtDetail.Rows(i)("CommodityName")
                     Else
                         GridEntry.Rows(i).Cells("colCommodity").Value = ""
                     End If
 
 
-                    If Not IsDBNull(DvTemp.Rows(i)("SpecificationCode")) Then
-                        GridEntry.Rows(i).Cells("colSpec").Value = DvTemp.Rows(i)("SpecificationCode") + " - " + DvTemp.Rows(i)("SpecificationName")
-                        GridEntry.Rows(i).Cells("colSpecCd").Value = DvTemp.Rows(i)("SpecificationCode")
+                    If Not IsDBNull(dtDetail.Rows(i)("SpecificationCode")) Then
+                        GridEntry.Rows(i).Cells("colSpec").Value = dtDetail.Rows(i)("SpecificationCode") + " - " + dtDetail.Rows(i)("SpecificationName")
+                        GridEntry.Rows(i).Cells("colSpecCd").Value = dtDetail.Rows(i)("SpecificationCode")
                     Else
                         GridEntry.Rows(i).Cells("colSpec").Value = ""
                         GridEntry.Rows(i).Cells("colSpecCd").Value = ""
@@ -158,78 +158,78 @@ Partial Public Class frmEntry
 
                     ' And evaluates all three tests even for a null code. DBNull.ToString returns
                     ' "", so no exception occurs. A blank or "-" coating code is shown as empty.
-                    If Not IsDBNull(DvTemp.Rows(i)("CoatingCode")) And DvTemp.Rows(i)("CoatingCode").ToString <> "" And DvTemp.Rows(i)("CoatingCode").ToString <> "-" Then
-                        GridEntry.Rows(i).Cells("colCoating").Value = DvTemp.Rows(i)("CoatingCode") + " - " + DvTemp.Rows(i)("CoatingName")
+                    If Not IsDBNull(dtDetail.Rows(i)("CoatingCode")) And dtDetail.Rows(i)("CoatingCode").ToString <> "" And dtDetail.Rows(i)("CoatingCode").ToString <> "-" Then
+                        GridEntry.Rows(i).Cells("colCoating").Value = dtDetail.Rows(i)("CoatingCode") + " - " + dtDetail.Rows(i)("CoatingName")
                     Else
                         GridEntry.Rows(i).Cells("colCoating").Value = ""
                     End If
 
-                    If Not IsDBNull(DvTemp.Rows(i)("Oiling")) Then
-                        GridEntry.Rows(i).Cells("colOiling").Value = DvTemp.Rows(i)("Oiling")
+                    If Not IsDBNull(dtDetail.Rows(i)("Oiling")) Then
+                        GridEntry.Rows(i).Cells("colOiling").Value = dtDetail.Rows(i)("Oiling")
                     Else
                         GridEntry.Rows(i).Cells("colOiling").Value = ""
                     End If
 
-                    If Not IsDBNull(DvTemp.Rows(i)("Thick")) Then
-                        GridEntry.Rows(i).Cells("colThick").Value = DvTemp.Rows(i)("Thick")
+                    If Not IsDBNull(dtDetail.Rows(i)("Thick")) Then
+                        GridEntry.Rows(i).Cells("colThick").Value = dtDetail.Rows(i)("Thick")
                     Else
                         GridEntry.Rows(i).Cells("colThick").Value = ""
                     End If
 
-                    If Not IsDBNull(DvTemp.Rows(i)("Width")) Then
-                        GridEntry.Rows(i).Cells("colWidth").Value = DvTemp.Rows(i)("Width")
+                    If Not IsDBNull(dtDetail.Rows(i)("Width")) Then
+                        GridEntry.Rows(i).Cells("colWidth").Value = dtDetail.Rows(i)("Width")
                     Else
                         GridEntry.Rows(i).Cells("colWidth").Value = ""
                     End If
 
-                    If Not IsDBNull(DvTemp.Rows(i)("Length1")) Then
-                        GridEntry.Rows(i).Cells("colLength1").Value = DvTemp.Rows(i)("Length1")
+                    If Not IsDBNull(dtDetail.Rows(i)("Length1")) Then
+                        GridEntry.Rows(i).Cells("colLength1").Value = dtDetail.Rows(i)("Length1")
                     Else
                         GridEntry.Rows(i).Cells("colLength1").Value = ""
                     End If
 
-                    If Not IsDBNull(DvTemp.Rows(i)("Length2")) Then
-                        GridEntry.Rows(i).Cells("colLength2").Value = DvTemp.Rows(i)("Length2")
+                    If Not IsDBNull(dtDetail.Rows(i)("Length2")) Then
+                        GridEntry.Rows(i).Cells("colLength2").Value = dtDetail.Rows(i)("Length2")
                     Else
                         GridEntry.Rows(i).Cells("colLength2").Value = ""
                     End If
 
-                    If Not IsDBNull(DvTemp.Rows(i)("UOM")) Then
-                        GridEntry.Rows(i).Cells("colUOM").Value = DvTemp.Rows(i)("UOM")
+                    If Not IsDBNull(dtDetail.Rows(i)("UOM")) Then
+                        GridEntry.Rows(i).Cells("colUOM").Value = dtDetail.Rows(i)("UOM")
                     Else
                         GridEntry.Rows(i).Cells("colUOM").Value = ""
                     End If
 
 
-                    GridEntry.Rows(i).Cells("colCase").Value = FormattingNoDecimalValue(DvTemp.Rows(i)("Case"), False, False)
-                    GridEntry.Rows(i).Cells("colQty").Value = FormattingNoDecimalValue(DvTemp.Rows(i)("Qty"), False, False)
-                    GridEntry.Rows(i).Cells("colWeight").Value = FormattingNoDecimalValue(DvTemp.Rows(i)("Weight"), False, False)
+                    GridEntry.Rows(i).Cells("colCase").Value = FormattingNoDecimalValue(dtDetail.Rows(i)("Case"), False, False)
+                    GridEntry.Rows(i).Cells("colQty").Value = FormattingNoDecimalValue(dtDetail.Rows(i)("Qty"), False, False)
+                    GridEntry.Rows(i).Cells("colWeight").Value = FormattingNoDecimalValue(dtDetail.Rows(i)("Weight"), False, False)
 
                     ' DefaultCurrency is overwritten on every line, so the last line decides it. A
                     ' line with no currency sets it to "IDR".
-                    If Not IsDBNull(DvTemp.Rows(i)("CurrencyCode")) Then
-                        GridEntry.Rows(i).Cells("colCurrency").Value = DvTemp.Rows(i)("CurrencyCode") + " - " + DvTemp.Rows(i)("CurrencyName")
-                        DefaultCurrency = DvTemp.Rows(i)("CurrencyCode")
+                    If Not IsDBNull(dtDetail.Rows(i)("CurrencyCode")) Then
+                        GridEntry.Rows(i).Cells("colCurrency").Value = dtDetail.Rows(i)("CurrencyCode") + " - " + dtDetail.Rows(i)("CurrencyName")
+                        DefaultCurrency = dtDetail.Rows(i)("CurrencyCode")
                     Else
                         GridEntry.Rows(i).Cells("colCurrency").Value = ""
                         DefaultCurrency = "IDR"
                     End If
-                    GridEntry.Rows(i).Cells("colUnitPrice").Value = FormattingNoDecimalValue(DvTemp.Rows(i)("Price"), True, False)
-                    GridEntry.Rows(i).Cells("colAmount").Value = FormattingNoDecimalValue(DvTemp.Rows(i)("Amount"), False, True)
-                    If Not IsDBNull(DvTemp.Rows(i)("CustomerSection")) Then
-                        GridEntry.Rows(i).Cells("colCustSect").Value = DvTemp.Rows(i)("CustomerSection")
+                    GridEntry.Rows(i).Cells("colUnitPrice").Value = FormattingNoDecimalValue(dtDetail.Rows(i)("Price"), True, False)
+                    GridEntry.Rows(i).Cells("colAmount").Value = FormattingNoDecimalValue(dtDetail.Rows(i)("Amount"), False, True)
+                    If Not IsDBNull(dtDetail.Rows(i)("CustomerSection")) Then
+                        GridEntry.Rows(i).Cells("colCustSect").Value = dtDetail.Rows(i)("CustomerSection")
                     Else
                         GridEntry.Rows(i).Cells("colCustSect").Value = ""
                     End If
-                    GridEntry.Rows(i).Cells("colDcSeqNo").Value = DvTemp.Rows(i)("DCSeqNo")
-                    If DvTemp.Rows(i)("CustSpecCode") Is DBNull.Value = False Then
-                        GridEntry.Rows(i).Cells("colCustSpec").Value = DvTemp.Rows(i)("CustSpecCode") + " - " + DvTemp.Rows(i)("CustSpecName")
+                    GridEntry.Rows(i).Cells("colDcSeqNo").Value = dtDetail.Rows(i)("DCSeqNo")
+                    If dtDetail.Rows(i)("CustSpecCode") Is DBNull.Value = False Then
+                        GridEntry.Rows(i).Cells("colCustSpec").Value = dtDetail.Rows(i)("CustSpecCode") + " - " + dtDetail.Rows(i)("CustSpecName")
                     Else
                         GridEntry.Rows(i).Cells("colCustSpec").Value = ""
                     End If
                     ' One line with a NextProcess value is enough to treat the whole document as
                     ' invoiced.
-                    If Not IsDBNull(DvTemp.Rows(i)("NextProcess")) Then
+                    If Not IsDBNull(dtDetail.Rows(i)("NextProcess")) Then
                         If AlreadyInvoiced = False Then
                             AlreadyInvoiced = True
                         End If
@@ -253,7 +253,7 @@ Partial Public Class frmEntry
             ' The header Timestamp bytes are turned into hex text, which keeps every byte (the
             ' default encoding does not: under Mono it is UTF-8). Any later comparison of
             ' timeStamp must use the same conversion to get the same string.
-            timeStamp = BitConverter.ToString(DtTemp.Rows(0)("Timestamp"))
+            timeStamp = BitConverter.ToString(dtHeader.Rows(0)("Timestamp"))
         End If
 
     End Sub

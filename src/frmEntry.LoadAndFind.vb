@@ -385,10 +385,10 @@ Partial Public Class frmEntry
                         CbDelvChargYearNo.SelectedValue = doDate.Substring(8, 2)
                         ' Converting to Integer drops the leading zero, so "03" becomes 3 before
                         ' it is assigned to the month box.
-                        Dim strMonth As Integer = doDate.Substring(3, 2)
+                        Dim monthNo As Integer = doDate.Substring(3, 2)
 
 
-                        CbDelvChargMonthNo.SelectedValue = strMonth
+                        CbDelvChargMonthNo.SelectedValue = monthNo
 
                         If stateEntry = stateNew Then
 
@@ -402,8 +402,8 @@ Partial Public Class frmEntry
                             For i = 0 To GridEntry.Rows.Count - 1
                                 If GridEntry.Rows(i).Cells(0).Value = False Then
 
-                                    Dim cbChecking = GridEntry.Rows(i).Cells("colDONo").Value.ToString()
-                                    If cbChecking = DONoselected Then
+                                    Dim rowDONo = GridEntry.Rows(i).Cells("colDONo").Value.ToString()
+                                    If rowDONo = DONoselected Then
                                         GridEntry.Rows(i).Cells(0).Value = True
                                     End If
                                 End If
@@ -437,8 +437,8 @@ Partial Public Class frmEntry
                     For i = 0 To GridEntry.Rows.Count - 1
                         If GridEntry.Rows(i).Cells(0).Value = True Then
 
-                            Dim cbChecking = GridEntry.Rows(i).Cells("colDONo").Value.ToString()
-                            If cbChecking = DONoselected Then
+                            Dim rowDONo = GridEntry.Rows(i).Cells("colDONo").Value.ToString()
+                            If rowDONo = DONoselected Then
                                 GridEntry.Rows(i).Cells(0).Value = False
                             End If
                         End If

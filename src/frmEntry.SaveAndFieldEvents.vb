@@ -14,54 +14,54 @@ Partial Public Class frmEntry
         btnFlag(Me)
 
         If stateEntry = stateNew Then
-            Dim varTmp As Decimal
-            Dim taxTmp As String
+            Dim amount As Decimal
+            Dim length2 As String
 
-            For varX As Integer = 0 To GridEntry.Rows.Count - 1
-                If GridEntry.Rows(varX).Cells(0).Value = True Then
+            For rowIndex As Integer = 0 To GridEntry.Rows.Count - 1
+                If GridEntry.Rows(rowIndex).Cells(0).Value = True Then
 
                     ' The header is written once, for the first checked row whose DO number equals
                     ' DONoselected. The DCNumber it returns is reused for every detail line after
                     ' it.
-                    If i = 0 And DONoselected = GridEntry.Rows(varX).Cells("colDONo").Value Then
-                        Dim dtsv As DataTable
-                        dtsv = ChargeApp.saveheader(CbPostPeriod.SelectedValue, TxtDelvCharDate.Text, GridEntry.Rows(varX).Cells("colDONo").Value,
-                                               GridEntry.Rows(varX).Cells("colDODate").Value, getCode(GridEntry.Rows(varX).Cells("colHandlingClass").Value),
-                                               getCode(GridEntry.Rows(varX).Cells("colCustomer").Value), GridEntry.Rows(varX).Cells("colCustSect").Value,
-                                               GridEntry.Rows(varX).Cells("colCustPONo").Value, getCode(GridEntry.Rows(varX).Cells("colLocation").Value),
-                                               getCode(GridEntry.Rows(varX).Cells("colPlant").Value), "Y", strUserLogin, My.Application.Info.AssemblyName)
+                    If i = 0 And DONoselected = GridEntry.Rows(rowIndex).Cells("colDONo").Value Then
+                        Dim savedHeader As DataTable
+                        savedHeader = ChargeApp.saveheader(CbPostPeriod.SelectedValue, TxtDelvCharDate.Text, GridEntry.Rows(rowIndex).Cells("colDONo").Value,
+                                               GridEntry.Rows(rowIndex).Cells("colDODate").Value, getCode(GridEntry.Rows(rowIndex).Cells("colHandlingClass").Value),
+                                               getCode(GridEntry.Rows(rowIndex).Cells("colCustomer").Value), GridEntry.Rows(rowIndex).Cells("colCustSect").Value,
+                                               GridEntry.Rows(rowIndex).Cells("colCustPONo").Value, getCode(GridEntry.Rows(rowIndex).Cells("colLocation").Value),
+                                               getCode(GridEntry.Rows(rowIndex).Cells("colPlant").Value), "Y", strUserLogin, My.Application.Info.AssemblyName)
                         ' DCNumber is the first column of the first row saveheader returns. Every
                         ' savedetail call depends on it.
-                        DCNumber = dtsv.Rows(0).Item(0)
+                        DCNumber = savedHeader.Rows(0).Item(0)
                         i += 1
                     End If
                     ' Decimal Nothing is 0, so a row with an empty amount saves 0. The reset also
                     ' stops the previous row's amount from carrying over.
-                    varTmp = Nothing
-                    If String.IsNullOrEmpty(GridEntry.Rows(varX).Cells("colAmount").Value) = False Then varTmp = GridEntry.Rows(varX).Cells("colAmount").Value
-                    taxTmp = GridEntry.Rows(varX).Cells("colLength2").Value.ToString
+                    amount = Nothing
+                    If String.IsNullOrEmpty(GridEntry.Rows(rowIndex).Cells("colAmount").Value) = False Then amount = GridEntry.Rows(rowIndex).Cells("colAmount").Value
+                    length2 = GridEntry.Rows(rowIndex).Cells("colLength2").Value.ToString
 
                     ' An empty length is passed as the literal text "NULL". Otherwise thousands
                     ' separators are stripped, so "1,250.5" is sent as "1250.5".
-                    If taxTmp = "" Then
-                        taxTmp = "NULL"
+                    If length2 = "" Then
+                        length2 = "NULL"
                     Else
-                        taxTmp = taxTmp.Replace(",", "")
+                        length2 = length2.Replace(",", "")
                     End If
 
-                    ChargeApp.savedetail(DCNumber, GridEntry.Rows(varX).Cells("colDcSeqNo").Value.ToString.Trim, GridEntry.Rows(varX).Cells("colSONo").Value.ToString.Trim,
-                                    GridEntry.Rows(varX).Cells("colCommercialFlag").Value.ToString.Trim, getCode(GridEntry.Rows(varX).Cells("colTax").Value).ToString.Trim,
-                                    getCode(GridEntry.Rows(varX).Cells("colFacility").Value).ToString.Trim,
-                                    GridEntry.Rows(varX).Cells("colProdctNo").Value.ToString.Trim, GridEntry.Rows(varX).Cells("colPartNo").Value.ToString.Trim,
-                                    GridEntry.Rows(varX).Cells("colPartName").Value.ToString.Trim, GridEntry.Rows(varX).Cells("colModel").Value.ToString.Trim,
-                                    getCode(GridEntry.Rows(varX).Cells("colCommodity").Value.ToString.Trim), GridEntry.Rows(varX).Cells("colSpecCd").Value.ToString.Trim,
-                                    getCode(GridEntry.Rows(varX).Cells("colCustSpec").Value.ToString.Trim), getCode(GridEntry.Rows(varX).Cells("colCoating").Value.ToString.Trim),
-                                    GridEntry.Rows(varX).Cells("colOiling").Value.ToString.Trim, GridEntry.Rows(varX).Cells("colThick").Value.ToString.Trim,
-                                    GridEntry.Rows(varX).Cells("colWidth").Value.ToString.Trim, GridEntry.Rows(varX).Cells("colLength1").Value.ToString.Trim,
-                                    taxTmp, GridEntry.Rows(varX).Cells("colCase").Value.ToString.Trim, GridEntry.Rows(varX).Cells("colQty").Value.ToString.Trim,
-                                    GridEntry.Rows(varX).Cells("colWeight").Value.ToString.Trim, getCode(GridEntry.Rows(varX).Cells("colUOM").Value.ToString.Trim),
-                                    getCode(GridEntry.Rows(varX).Cells("colCurrency").Value.ToString.Trim), GridEntry.Rows(varX).Cells("colUnitPrice").Value.ToString.Trim,
-                                    varTmp, "Y", strUserLogin, My.Application.Info.AssemblyName)
+                    ChargeApp.savedetail(DCNumber, GridEntry.Rows(rowIndex).Cells("colDcSeqNo").Value.ToString.Trim, GridEntry.Rows(rowIndex).Cells("colSONo").Value.ToString.Trim,
+                                    GridEntry.Rows(rowIndex).Cells("colCommercialFlag").Value.ToString.Trim, getCode(GridEntry.Rows(rowIndex).Cells("colTax").Value).ToString.Trim,
+                                    getCode(GridEntry.Rows(rowIndex).Cells("colFacility").Value).ToString.Trim,
+                                    GridEntry.Rows(rowIndex).Cells("colProdctNo").Value.ToString.Trim, GridEntry.Rows(rowIndex).Cells("colPartNo").Value.ToString.Trim,
+                                    GridEntry.Rows(rowIndex).Cells("colPartName").Value.ToString.Trim, GridEntry.Rows(rowIndex).Cells("colModel").Value.ToString.Trim,
+                                    getCode(GridEntry.Rows(rowIndex).Cells("colCommodity").Value.ToString.Trim), GridEntry.Rows(rowIndex).Cells("colSpecCd").Value.ToString.Trim,
+                                    getCode(GridEntry.Rows(rowIndex).Cells("colCustSpec").Value.ToString.Trim), getCode(GridEntry.Rows(rowIndex).Cells("colCoating").Value.ToString.Trim),
+                                    GridEntry.Rows(rowIndex).Cells("colOiling").Value.ToString.Trim, GridEntry.Rows(rowIndex).Cells("colThick").Value.ToString.Trim,
+                                    GridEntry.Rows(rowIndex).Cells("colWidth").Value.ToString.Trim, GridEntry.Rows(rowIndex).Cells("colLength1").Value.ToString.Trim,
+                                    length2, GridEntry.Rows(rowIndex).Cells("colCase").Value.ToString.Trim, GridEntry.Rows(rowIndex).Cells("colQty").Value.ToString.Trim,
+                                    GridEntry.Rows(rowIndex).Cells("colWeight").Value.ToString.Trim, getCode(GridEntry.Rows(rowIndex).Cells("colUOM").Value.ToString.Trim),
+                                    getCode(GridEntry.Rows(rowIndex).Cells("colCurrency").Value.ToString.Trim), GridEntry.Rows(rowIndex).Cells("colUnitPrice").Value.ToString.Trim,
+                                    amount, "Y", strUserLogin, My.Application.Info.AssemblyName)
 
                 End If
             Next
@@ -96,30 +96,30 @@ Partial Public Class frmEntry
             ' was loaded, turned into hex text the same way. Otherwise, or when the charge is
             ' gone, the update ends in MULTIUSER.
             If timeStamp.Equals(CurrentTimeStamp) Then
-                Dim varTmp As Decimal
-                For varX As Integer = 0 To GridEntry.Rows.Count - 1
+                Dim amount As Decimal
+                For rowIndex As Integer = 0 To GridEntry.Rows.Count - 1
                     ' In edit mode the header is always rebuilt from the first grid row, whether
                     ' or not that row is checked.
                     If i = 0 Then
-                        ChargeApp.updateheader(DCNumber, CbPostPeriod.SelectedValue, TxtDelvCharDate.Text, GridEntry.Rows(varX).Cells("colDONo").Value,
-                                          GridEntry.Rows(varX).Cells("colDODate").Value, getCode(GridEntry.Rows(varX).Cells("colHandlingClass").Value),
-                                          getCode(GridEntry.Rows(varX).Cells("colCustomer").Value), GridEntry.Rows(varX).Cells("colCustSect").Value,
-                                          GridEntry.Rows(varX).Cells("colCustPONo").Value, getCode(GridEntry.Rows(varX).Cells("colLocation").Value),
-                                          getCode(GridEntry.Rows(varX).Cells("colPlant").Value), "Y", strUserLogin, My.Application.Info.AssemblyName)
+                        ChargeApp.updateheader(DCNumber, CbPostPeriod.SelectedValue, TxtDelvCharDate.Text, GridEntry.Rows(rowIndex).Cells("colDONo").Value,
+                                          GridEntry.Rows(rowIndex).Cells("colDODate").Value, getCode(GridEntry.Rows(rowIndex).Cells("colHandlingClass").Value),
+                                          getCode(GridEntry.Rows(rowIndex).Cells("colCustomer").Value), GridEntry.Rows(rowIndex).Cells("colCustSect").Value,
+                                          GridEntry.Rows(rowIndex).Cells("colCustPONo").Value, getCode(GridEntry.Rows(rowIndex).Cells("colLocation").Value),
+                                          getCode(GridEntry.Rows(rowIndex).Cells("colPlant").Value), "Y", strUserLogin, My.Application.Info.AssemblyName)
                         i += 1
                     End If
                     ' The amount is read for every row, including unchecked ones. It is passed to
                     ' both updatedetail calls.
-                    varTmp = GridEntry.Rows(varX).Cells("colAmount").Value
+                    amount = GridEntry.Rows(rowIndex).Cells("colAmount").Value
 
-                    If GridEntry.Rows(varX).Cells(0).Value = True Then
+                    If GridEntry.Rows(rowIndex).Cells(0).Value = True Then
                         ' Unlike the add path, a DBNull length is passed as "" and its commas are
                         ' kept.
-                        ChargeApp.updatedetail(DCNumber, GridEntry.Rows(varX).Cells("colDcSeqNo").Value, GridEntry.Rows(varX).Cells("colSONo").Value, GridEntry.Rows(varX).Cells("colCommercialFlag").Value, getCode(GridEntry.Rows(varX).Cells("colTax").Value), getCode(GridEntry.Rows(varX).Cells("colFacility").Value), GridEntry.Rows(varX).Cells("colProdctNo").Value, GridEntry.Rows(varX).Cells("colPartNo").Value, GridEntry.Rows(varX).Cells("colPartName").Value, GridEntry.Rows(varX).Cells("colModel").Value, getCode(GridEntry.Rows(varX).Cells("colCommodity").Value), GridEntry.Rows(varX).Cells("colSpecCd").Value, getCode(GridEntry.Rows(varX).Cells("colCustSpec").Value), getCode(GridEntry.Rows(varX).Cells("colCoating").Value), GridEntry.Rows(varX).Cells("colOiling").Value, GridEntry.Rows(varX).Cells("colThick").Value, GridEntry.Rows(varX).Cells("colWidth").Value, GridEntry.Rows(varX).Cells("colLength1").Value, If(IsDBNull(GridEntry.Rows(varX).Cells("colLength2").Value), "", GridEntry.Rows(varX).Cells("colLength2").Value), GridEntry.Rows(varX).Cells("colCase").Value.ToString.Trim, GridEntry.Rows(varX).Cells("colQty").Value, GridEntry.Rows(varX).Cells("colWeight").Value, getCode(GridEntry.Rows(varX).Cells("colUOM").Value), getCode(GridEntry.Rows(varX).Cells("colCurrency").Value), GridEntry.Rows(varX).Cells("colUnitPrice").Value, varTmp, "Y", strUserLogin, My.Application.Info.AssemblyName)
+                        ChargeApp.updatedetail(DCNumber, GridEntry.Rows(rowIndex).Cells("colDcSeqNo").Value, GridEntry.Rows(rowIndex).Cells("colSONo").Value, GridEntry.Rows(rowIndex).Cells("colCommercialFlag").Value, getCode(GridEntry.Rows(rowIndex).Cells("colTax").Value), getCode(GridEntry.Rows(rowIndex).Cells("colFacility").Value), GridEntry.Rows(rowIndex).Cells("colProdctNo").Value, GridEntry.Rows(rowIndex).Cells("colPartNo").Value, GridEntry.Rows(rowIndex).Cells("colPartName").Value, GridEntry.Rows(rowIndex).Cells("colModel").Value, getCode(GridEntry.Rows(rowIndex).Cells("colCommodity").Value), GridEntry.Rows(rowIndex).Cells("colSpecCd").Value, getCode(GridEntry.Rows(rowIndex).Cells("colCustSpec").Value), getCode(GridEntry.Rows(rowIndex).Cells("colCoating").Value), GridEntry.Rows(rowIndex).Cells("colOiling").Value, GridEntry.Rows(rowIndex).Cells("colThick").Value, GridEntry.Rows(rowIndex).Cells("colWidth").Value, GridEntry.Rows(rowIndex).Cells("colLength1").Value, If(IsDBNull(GridEntry.Rows(rowIndex).Cells("colLength2").Value), "", GridEntry.Rows(rowIndex).Cells("colLength2").Value), GridEntry.Rows(rowIndex).Cells("colCase").Value.ToString.Trim, GridEntry.Rows(rowIndex).Cells("colQty").Value, GridEntry.Rows(rowIndex).Cells("colWeight").Value, getCode(GridEntry.Rows(rowIndex).Cells("colUOM").Value), getCode(GridEntry.Rows(rowIndex).Cells("colCurrency").Value), GridEntry.Rows(rowIndex).Cells("colUnitPrice").Value, amount, "Y", strUserLogin, My.Application.Info.AssemblyName)
                     Else
                         ' Unchecked rows are still written. They differ from checked rows only by
                         ' the "N" flag, while checked rows get "Y".
-                        ChargeApp.updatedetail(DCNumber, GridEntry.Rows(varX).Cells("colDcSeqNo").Value, GridEntry.Rows(varX).Cells("colSONo").Value, GridEntry.Rows(varX).Cells("colCommercialFlag").Value, getCode(GridEntry.Rows(varX).Cells("colTax").Value), getCode(GridEntry.Rows(varX).Cells("colFacility").Value), GridEntry.Rows(varX).Cells("colProdctNo").Value, GridEntry.Rows(varX).Cells("colPartNo").Value, GridEntry.Rows(varX).Cells("colPartName").Value, GridEntry.Rows(varX).Cells("colModel").Value, getCode(GridEntry.Rows(varX).Cells("colCommodity").Value), GridEntry.Rows(varX).Cells("colSpecCd").Value, getCode(GridEntry.Rows(varX).Cells("colCustSpec").Value), getCode(GridEntry.Rows(varX).Cells("colCoating").Value), GridEntry.Rows(varX).Cells("colOiling").Value, GridEntry.Rows(varX).Cells("colThick").Value, GridEntry.Rows(varX).Cells("colWidth").Value, GridEntry.Rows(varX).Cells("colLength1").Value, If(IsDBNull(GridEntry.Rows(varX).Cells("colLength2").Value), "", GridEntry.Rows(varX).Cells("colLength2").Value), GridEntry.Rows(varX).Cells("colCase").Value.ToString.Trim, GridEntry.Rows(varX).Cells("colQty").Value, GridEntry.Rows(varX).Cells("colWeight").Value, getCode(GridEntry.Rows(varX).Cells("colUOM").Value), getCode(GridEntry.Rows(varX).Cells("colCurrency").Value), GridEntry.Rows(varX).Cells("colUnitPrice").Value, varTmp, "N", strUserLogin, My.Application.Info.AssemblyName)
+                        ChargeApp.updatedetail(DCNumber, GridEntry.Rows(rowIndex).Cells("colDcSeqNo").Value, GridEntry.Rows(rowIndex).Cells("colSONo").Value, GridEntry.Rows(rowIndex).Cells("colCommercialFlag").Value, getCode(GridEntry.Rows(rowIndex).Cells("colTax").Value), getCode(GridEntry.Rows(rowIndex).Cells("colFacility").Value), GridEntry.Rows(rowIndex).Cells("colProdctNo").Value, GridEntry.Rows(rowIndex).Cells("colPartNo").Value, GridEntry.Rows(rowIndex).Cells("colPartName").Value, GridEntry.Rows(rowIndex).Cells("colModel").Value, getCode(GridEntry.Rows(rowIndex).Cells("colCommodity").Value), GridEntry.Rows(rowIndex).Cells("colSpecCd").Value, getCode(GridEntry.Rows(rowIndex).Cells("colCustSpec").Value), getCode(GridEntry.Rows(rowIndex).Cells("colCoating").Value), GridEntry.Rows(rowIndex).Cells("colOiling").Value, GridEntry.Rows(rowIndex).Cells("colThick").Value, GridEntry.Rows(rowIndex).Cells("colWidth").Value, GridEntry.Rows(rowIndex).Cells("colLength1").Value, If(IsDBNull(GridEntry.Rows(rowIndex).Cells("colLength2").Value), "", GridEntry.Rows(rowIndex).Cells("colLength2").Value), GridEntry.Rows(rowIndex).Cells("colCase").Value.ToString.Trim, GridEntry.Rows(rowIndex).Cells("colQty").Value, GridEntry.Rows(rowIndex).Cells("colWeight").Value, getCode(GridEntry.Rows(rowIndex).Cells("colUOM").Value), getCode(GridEntry.Rows(rowIndex).Cells("colCurrency").Value), GridEntry.Rows(rowIndex).Cells("colUnitPrice").Value, amount, "N", strUserLogin, My.Application.Info.AssemblyName)
                     End If
                 Next
                 ShowMessageBox("UPDATED", "", "")

@@ -87,14 +87,14 @@ Public Class frmSearch
     End Sub
     Public Sub refreshData()
 
-        Dim GetSearch As DataTable
+        Dim searchResult As DataTable
         Dim num As Integer
         stateList = "search"
         btnFlag(Me)
 
         GridSearch.Rows.Clear()
-        GetSearch = ChargeApp.GetSearch(CbPostPeriod.SelectedValue, TxtDelvChargeNo.Text, CbHandClass.SelectedValue, CbCustomer.SelectedValue, TxtDelvDateFrom.Text, TxtDelvDateTo.Text, TxtCustPONo.Text, TxtDelvOrdNo.Text, strAdminStatus)
-        If GetSearch.Rows.Count > 0 Then
+        searchResult = ChargeApp.GetSearch(CbPostPeriod.SelectedValue, TxtDelvChargeNo.Text, CbHandClass.SelectedValue, CbCustomer.SelectedValue, TxtDelvDateFrom.Text, TxtDelvDateTo.Text, TxtCustPONo.Text, TxtDelvOrdNo.Text, strAdminStatus)
+        If searchResult.Rows.Count > 0 Then
             ' The status column is shown only to admins.
             If strAdminStatus = "Y" Then
                 GridSearch.Columns("colStatus").Visible = True
@@ -104,19 +104,19 @@ Public Class frmSearch
 
             ' Row indexes line up with num because the grid was cleared above and the user cannot
             ' add rows.
-            For num = 0 To GetSearch.Rows.Count - 1
+            For num = 0 To searchResult.Rows.Count - 1
                 GridSearch.Rows.Add()
-                GridSearch.Rows(num).Cells("colPostingPeriod").Value = GetSearch.Rows(num).Item("Postper")
-                GridSearch.Rows(num).Cells("colDCNo").Value = GetSearch.Rows(num).Item("DCNo")
-                GridSearch.Rows(num).Cells("colDCDate").Value = CDate(GetSearch.Rows(num).Item("DCDate")).ToString("dd/MM/yyyy")
-                GridSearch.Rows(num).Cells("colHandlingClass").Value = GetSearch.Rows(num).Item("HandlingClassCode") + " - " + GetSearch.Rows(num).Item("HandlingClassName")
-                GridSearch.Rows(num).Cells("colCustomer").Value = GetSearch.Rows(num).Item("CustomerCode") + " - " + GetSearch.Rows(num).Item("CustomerName")
-                GridSearch.Rows(num).Cells("colDlvDate").Value = CDate(GetSearch.Rows(num).Item("DODate")).ToString("dd/MM/yyyy")
-                GridSearch.Rows(num).Cells("colCustPONo").Value = GetSearch.Rows(num).Item("CustPONo")
-                GridSearch.Rows(num).Cells("colDONo").Value = GetSearch.Rows(num).Item("DONo")
+                GridSearch.Rows(num).Cells("colPostingPeriod").Value = searchResult.Rows(num).Item("Postper")
+                GridSearch.Rows(num).Cells("colDCNo").Value = searchResult.Rows(num).Item("DCNo")
+                GridSearch.Rows(num).Cells("colDCDate").Value = CDate(searchResult.Rows(num).Item("DCDate")).ToString("dd/MM/yyyy")
+                GridSearch.Rows(num).Cells("colHandlingClass").Value = searchResult.Rows(num).Item("HandlingClassCode") + " - " + searchResult.Rows(num).Item("HandlingClassName")
+                GridSearch.Rows(num).Cells("colCustomer").Value = searchResult.Rows(num).Item("CustomerCode") + " - " + searchResult.Rows(num).Item("CustomerName")
+                GridSearch.Rows(num).Cells("colDlvDate").Value = CDate(searchResult.Rows(num).Item("DODate")).ToString("dd/MM/yyyy")
+                GridSearch.Rows(num).Cells("colCustPONo").Value = searchResult.Rows(num).Item("CustPONo")
+                GridSearch.Rows(num).Cells("colDONo").Value = searchResult.Rows(num).Item("DONo")
                 ' Only a trimmed "Y" counts as Active; anything else, including an empty value,
                 ' shows as Inactive.
-                GridSearch.Rows(num).Cells("colStatus").Value = IIf(GetSearch.Rows(num).Item("Status").ToString.Trim = "Y", "Active", "Inactive")
+                GridSearch.Rows(num).Cells("colStatus").Value = IIf(searchResult.Rows(num).Item("Status").ToString.Trim = "Y", "Active", "Inactive")
             Next
         Else
             ' The grid is already cleared, so an empty result leaves it empty.
@@ -170,11 +170,11 @@ Public Class frmSearch
         ' Closing is refused while the entry screen is in another state; if no CANCELEDIT message
         ' exists, the form closes without writing the exit time.
         If Not stateEntry = "search" Then
-            Dim x = SysMsg.fGetSysMessage("", "", "CANCELEDIT")
-            If IsNothing(x) Then
+            Dim cancelEditMessage = SysMsg.fGetSysMessage("", "", "CANCELEDIT")
+            If IsNothing(cancelEditMessage) Then
                 Exit Sub
             Else
-                MessageBox.Show(SysMsg.fGetSysMessage("", "", "CANCELEDIT"), SysMsg.fGetmessageType("CANCELEDIT"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(cancelEditMessage, SysMsg.fGetmessageType("CANCELEDIT"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 e.Cancel = True
                 If frmEntry.WindowState = FormWindowState.Minimized Then
                     frmEntry.WindowState = FormWindowState.Normal
@@ -262,13 +262,12 @@ Public Class frmSearch
         ' An empty masked box reads "  /  /", which trims to "/  /", so the range check only runs
         ' once a To date has been entered.
         If Not TxtDelvDateTo.Text.Trim = "/  /" Then
-            Dim DateFromStr As DateTime = DateTime.ParseExact(TxtDelvDateFrom.Text.Trim, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
-            Dim DateToStr As DateTime = DateTime.ParseExact(TxtDelvDateTo.Text.Trim, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
-            Dim DateCompare = DateTime.Compare(DateToStr, DateFromStr)
+            Dim dateFrom As DateTime = DateTime.ParseExact(TxtDelvDateFrom.Text.Trim, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+            Dim dateTo As DateTime = DateTime.ParseExact(TxtDelvDateTo.Text.Trim, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
 
             ' A To date earlier than the new From date is cleared rather than kept as an empty
             ' range.
-            If DateCompare < 0 Then
+            If DateTime.Compare(dateTo, dateFrom) < 0 Then
                 TxtDelvDateTo.Clear()
             End If
         End If
