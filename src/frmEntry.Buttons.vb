@@ -1,4 +1,3 @@
-Imports System.Text
 Partial Public Class frmEntry
 
     Private Sub btnApply_Click(sender As Object, e As EventArgs) Handles btnApply.Click
